@@ -13,7 +13,7 @@ Public Class CHydros
         ' position and later edits to pHydrograph are not seen.
         curH = FindCurve(pHydrograph.strName)
         If curH IsNot Nothing Then
-            intIndex = RemoveCurve(pHydrograph.strName)
+            RemoveCurve(pHydrograph.strName)
         End If
         newH = New CHydrograph
         newH.CopyHydrograph(pHydrograph, True)
@@ -36,7 +36,7 @@ Public Class CHydros
         ' Same as AddHydro but keyed by strBank, so one hydrograph is kept per bank.
         curH = FindCurveBank(pHydrograph.strBank)
         If curH IsNot Nothing Then
-            intIndex = RemoveCurveBank(pHydrograph.strBank)
+            RemoveCurveBank(pHydrograph.strBank)
         End If
         newH = New CHydrograph
         newH.CopyHydrograph(pHydrograph, True)
@@ -117,25 +117,25 @@ Public Class CHydros
                             If nHydro IsNot Nothing Then
                                 'Add last hydrograph
                                 If blnNeedsZero Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 212, "HYDRO LOAD", nHydro.strName, "Hydrograph did not start with a zero time value.  One was added by GalreRix.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 212, "HYDRO LOAD", nHydro.strName, "Hydrograph did not start with a zero time value.  One was added by GalreRix.")
                                     nHydro.InsertIn(0, 0, 0)
                                     blnZeroVal = True
                                 End If
                                 If blnNeedsFinal Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 213, "HYDRO LOAD", nHydro.strName, "Hydrograph did not end with a 1500 time value.  One was added by GalreRix.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 213, "HYDRO LOAD", nHydro.strName, "Hydrograph did not end with a 1500 time value.  One was added by GalreRix.")
                                     nHydro.InsertIn(1500, 0, 0)
                                 End If
                                 If blnMinusValue Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 214, "HYDRO LOAD", nHydro.strName, "Hydrograph contained negative time values.  These values were not imported.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 214, "HYDRO LOAD", nHydro.strName, "Hydrograph contained negative time values.  These values were not imported.")
                                 End If
                                 If blnOutOfBounds1 Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 215, "HYDRO LOAD", nHydro.strName, "Hydrograph contained time values beyond 1500 minutes.  These values were not imported.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 215, "HYDRO LOAD", nHydro.strName, "Hydrograph contained time values beyond 1500 minutes.  These values were not imported.")
                                 End If
                                 If blnZeroVal = False Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 216, "HYDRO LOAD", nHydro.strName, "Flow at time 0 contains flow greater than zero.  The first point of the hydrograph needs to be zero.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 216, "HYDRO LOAD", nHydro.strName, "Flow at time 0 contains flow greater than zero.  The first point of the hydrograph needs to be zero.")
                                 End If
                                 If blnNegValue Then
-                                    pErrors.AddError(CError.ERROR_TYPE.error_warning, 217, "HYDRO LOAD", nHydro.strName, "Flow for a hydrograph point was negative.  These values were not imported.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 217, "HYDRO LOAD", nHydro.strName, "Flow for a hydrograph point was negative.  These values were not imported.")
                                 End If
                                 ' Peak and volume are set on nHydro before AddHydro, which stores
                                 ' a new copy rather than nHydro itself.
@@ -202,25 +202,25 @@ Public Class CHydros
                     ' The missing-zero check must run before the blnZeroVal check below. It sets
                     ' blnZeroVal, so an added (0,0) start does not also raise warning 216.
                     If blnNeedsZero Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 212, "HYDRO LOAD", nHydro.strName, "Hydrograph did not start with a zero time value.  One was added by GalreRix.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 212, "HYDRO LOAD", nHydro.strName, "Hydrograph did not start with a zero time value.  One was added by GalreRix.")
                         nHydro.InsertIn(0, 0, 0)
                         blnZeroVal = True
                     End If
                     If blnNeedsFinal Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 213, "HYDRO LOAD", nHydro.strName, "Hydrograph did not end with a 1500 time value.  One was added by GalreRix.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 213, "HYDRO LOAD", nHydro.strName, "Hydrograph did not end with a 1500 time value.  One was added by GalreRix.")
                         nHydro.InsertIn(1500, 0, 0)
                     End If
                     If blnMinusValue Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 214, "HYDRO LOAD", nHydro.strName, "Hydrograph contained negative time values.  These values were not imported.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 214, "HYDRO LOAD", nHydro.strName, "Hydrograph contained negative time values.  These values were not imported.")
                     End If
                     If blnOutOfBounds1 Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 215, "HYDRO LOAD", nHydro.strName, "Hydrograph contained time values beyond 1500 minutes.  These values were not imported.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 215, "HYDRO LOAD", nHydro.strName, "Hydrograph contained time values beyond 1500 minutes.  These values were not imported.")
                     End If
                     If blnZeroVal = False Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 216, "HYDRO LOAD", nHydro.strName, "Flow at time 0 contains flow greater than zero.  The first point of the hydrograph needs to be zero.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 216, "HYDRO LOAD", nHydro.strName, "Flow at time 0 contains flow greater than zero.  The first point of the hydrograph needs to be zero.")
                     End If
                     If blnNegValue Then
-                        pErrors.AddError(CError.ERROR_TYPE.error_warning, 217, "HYDRO LOAD", nHydro.strName, "Flow for a hydrograph point was negative.  These values were not imported.")
+                        pErrors.AddError(CError.ERROR_TYPE.WARNING, 217, "HYDRO LOAD", nHydro.strName, "Flow for a hydrograph point was negative.  These values were not imported.")
                     End If
                     nHydro.FindPeak()
                     nHydro.CalculateVolume()
@@ -234,7 +234,7 @@ Public Class CHydros
                 Else
                     intErrNum = CInt(ex.Data.Item("Number"))
                 End If
-                pErrors.AddError(CError.ERROR_TYPE.error_fatal, intErrNum, "HYDRO LOAD", "FILE", ex.Message)
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, intErrNum, "HYDRO LOAD", "FILE", ex.Message)
             Finally
                 ' Both loaders use file number 3, and it is released here even after an error.
                 FileClose(3)
@@ -318,14 +318,14 @@ Public Class CHydros
                                         If strCol.Trim.Length > 0 Then
                                             strCol = objFileIO.ReplaceBlank(strCol, "0")
                                             If Not IsNumeric(strCol) Then
-                                                pErrors.AddError(CError.ERROR_TYPE.error_fatal, ERROR_LOAD_MINCOL, "HYDRO LOAD", "GALRERIX2IN", "Time must be a numeric value.  Value=" & strCol)
+                                                pErrors.AddError(CError.ERROR_TYPE.FATAL, ERROR_LOAD_MINCOL, "HYDRO LOAD", "GALRERIX2IN", "Time must be a numeric value.  Value=" & strCol)
                                             Else
                                                 lngTimeVal = CLng(strCol)
                                             End If
                                             strCol = strIn.Substring(intIndex * 13 + 11, 8)
                                             strCol = objFileIO.ReplaceBlank(strCol, "0")
                                             If Not IsNumeric(strCol) Then
-                                                pErrors.AddError(CError.ERROR_TYPE.error_fatal, ERROR_LOAD_MINROW, "HYDRO LOAD", "GALRERIX2IN", "Flow must be a numeric value.  Value=" & strCol)
+                                                pErrors.AddError(CError.ERROR_TYPE.FATAL, ERROR_LOAD_MINROW, "HYDRO LOAD", "GALRERIX2IN", "Flow must be a numeric value.  Value=" & strCol)
                                             Else
                                                 dblFlowVal = CDbl(strCol)
                                             End If
@@ -346,7 +346,7 @@ Public Class CHydros
                                 End If
                             End If
                         Catch ex As Exception
-                            pErrors.AddError(CError.ERROR_TYPE.error_fatal, ERROR_LOAD_LINE, "HYDRO LOAD", "FILE", ex.Message)
+                            pErrors.AddError(CError.ERROR_TYPE.FATAL, ERROR_LOAD_LINE, "HYDRO LOAD", "FILE", ex.Message)
                         End Try
                     Loop
                     ' The last hydrograph has no following IMPORTHYDRO line, so it is stored here.
@@ -365,7 +365,7 @@ Public Class CHydros
                 Else
                     intErrNum = CInt(ex.Data.Item("Number"))
                 End If
-                pErrors.AddError(CError.ERROR_TYPE.error_fatal, intErrNum, "HYDRO LOAD", "FILE", ex.Message)
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, intErrNum, "HYDRO LOAD", "FILE", ex.Message)
             Finally
                 FileClose(3)
             End Try

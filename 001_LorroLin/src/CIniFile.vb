@@ -126,6 +126,8 @@ Public Class CIniFile
 
         ' There is no Try here, so write errors reach the caller. The key names match those
         ' LoadIniFile reads.
+        ' A path chosen in Options replaces the raw value read from the file.
+        If strVCRainFile Is Nothing OrElse strVCRainFile.Replace("%APPPATH%", strFullAppPath) <> strVCRainFileLoc Then strVCRainFile = strVCRainFileLoc
         Using sw As New StreamWriter(strFileFull)
             sw.WriteLine("[GalreRix2]")
             sw.WriteLine("sVCRain=" & Me.strVCRainFile)

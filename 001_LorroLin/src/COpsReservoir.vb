@@ -326,17 +326,17 @@ nextstep:
             If pRes.arrPoints.Count > 0 Then
 
                 If dblSpillway = 0 Then
-                    pErrors.AddError(CError.ERROR_TYPE.ERR_Warning, 1201, "RESERVOIR", intId & strHydroBank, "Reservoir spillway is undefined.  Spill information will be incorrect.")
+                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 1201, "RESERVOIR", intId & strHydroBank, "Reservoir spillway is undefined.  Spill information will be incorrect.")
                 End If
 
                 ' Only the first point's storage is checked. An empty curve skips all three
                 ' checks.
                 If CType(pRes.arrPoints(0), CCurvePoint).dblV <> 0 Then
-                    pErrors.AddError(CError.ERROR_TYPE.ERR_Warning, 1202, "RESERVOIR", intId & strHydroBank, "Stage-Storage-Discharge Curve must start with 0 volume.  Non-zero may not calculate the correct maximum elevation.")
+                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 1202, "RESERVOIR", intId & strHydroBank, "Stage-Storage-Discharge Curve must start with 0 volume.  Non-zero may not calculate the correct maximum elevation.")
                 End If
 
                 If pRes.arrPoints.Count = 1 Then
-                    pErrors.AddError(CError.ERROR_TYPE.ERR_Fatal, 1203, "RESERVOIR", intId & strHydroBank, "Stage-Storage-Discharge Curve must have at least 2 points in order to be a valid curve.  This curve cannot be used in the model.")
+                    pErrors.AddError(CError.ERROR_TYPE.FATAL, 1203, "RESERVOIR", intId & strHydroBank, "Stage-Storage-Discharge Curve must have at least 2 points in order to be a valid curve.  This curve cannot be used in the model.")
                 End If
             End If
         End If
@@ -371,7 +371,7 @@ nextstep:
         pRain = pRainCurves.FindCurve("J" & strStorm)
         Dim strRainKey As String
         If pRain Is Nothing Then
-            pErrors.AddError(CError.ERROR_TYPE.ERR_Fatal, 1220, "RESERVOIR", intId & strHydroBank, "Unable to find Rain Mass Curve 'J" & strStorm & "'.  GalreRix will not be able to run.")
+            pErrors.AddError(CError.ERROR_TYPE.FATAL, 1220, "RESERVOIR", intId & strHydroBank, "Unable to find Rain Mass Curve 'J" & strStorm & "'.  GalreRix will not be able to run.")
             strRainKey = "J" & strStorm
         Else
             strRainKey = pRain.strAltId

@@ -83,25 +83,25 @@ Partial Public Class COpsRouting
             If Me.dblDiameter > 0 Then
                 ' Any positive diameter triggers this warning, because zero means the pipe is
                 ' auto-sized.
-                Me.pErrors.AddError(CError.ERROR_TYPE.eWarning, 1101, "ROUTING", strid.Trim, "Pipe diameter was specified.  Unrealistic velocities may result.  Use Auto-pipe size instead.")
+                Me.pErrors.AddError(CError.ERROR_TYPE.WARNING, 1101, "ROUTING", strid.Trim, "Pipe diameter was specified.  Unrealistic velocities may result.  Use Auto-pipe size instead.")
             End If
             If Me.dblDiameter > 8 Then
-                Me.pErrors.AddError(CError.ERROR_TYPE.eWarning, 1102, "ROUTING", strid.Trim, "Pipe sizes are valid up to 8 feet.  This size may be an error.")
+                Me.pErrors.AddError(CError.ERROR_TYPE.WARNING, 1102, "ROUTING", strid.Trim, "Pipe sizes are valid up to 8 feet.  This size may be an error.")
             End If
         ElseIf Me.intType = 3 Then
             '40' road
             If Me.blnForceStreet = True Then
-                Me.pErrors.AddError(CError.ERROR_TYPE.eWarning, 1103, "ROUTING", strid.Trim, "Forcing all flows to remain in a 40' Road.  May lead to unrealistic flows on road.")
+                Me.pErrors.AddError(CError.ERROR_TYPE.WARNING, 1103, "ROUTING", strid.Trim, "Forcing all flows to remain in a 40' Road.  May lead to unrealistic flows on road.")
             End If
         End If
         'Check length
         If Me.intLength > 9999 Then
-            Me.pErrors.AddError(CError.ERROR_TYPE.eWarning, 1104, "ROUTING", strid.Trim, "Length of routing reach is 10,000 feet or longer.")
+            Me.pErrors.AddError(CError.ERROR_TYPE.WARNING, 1104, "ROUTING", strid.Trim, "Length of routing reach is 10,000 feet or longer.")
         End If
         'Check slope
         If Me.dblSlope <= 0 Or Me.dblSlope >= 1 Then
             ' Slope must lie strictly between 0 and 1. This is logged as an error, not a warning.
-            Me.pErrors.AddError(CError.ERROR_TYPE.eError, 1105, "ROUTING", strid.Trim, "Routing slope should be greater than 0 and less than 1.")
+            Me.pErrors.AddError(CError.ERROR_TYPE.FATAL, 1105, "ROUTING", strid.Trim, "Routing slope should be greater than 0 and less than 1.")
         End If
         ' Always returns True, even when errors were logged, so callers must inspect pErrors to
         ' see whether the reach is usable.

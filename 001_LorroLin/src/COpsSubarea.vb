@@ -163,25 +163,25 @@ Public Class COpsSubarea
         If intOps = 0 Then
             'TC limits
             If intTC < 5 Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1001, "SUBAREA", intId & strHydroBank & " ", "TC is less than 5 minutes.  TC should be between 5 and 30 minutes.")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1001, "SUBAREA", intId & strHydroBank & " ", "TC is less than 5 minutes.  TC should be between 5 and 30 minutes.")
             ElseIf intTC > 30 Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1002, "SUBAREA", intId & strHydroBank & " ", "TC is greater than 30 minutes.  TC should be between 5 and 30 minutes.")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1002, "SUBAREA", intId & strHydroBank & " ", "TC is greater than 30 minutes.  TC should be between 5 and 30 minutes.")
             End If
             'If we run into a 5' x 5' box in this part of the model, it is likely that something has gone
             'wrong.  Someone has set the subarea area too small for GalreRix OR an op somewhere along the line
             'did not move flow and we got a routing at 5-minutes (small area with small TC=min area / min TC)
             If intTC = 5 And intArea = 5 Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrMild, 1008, "SUBAREA", intId & strHydroBank & " ", "TC and Area are set to minimum values(5).  May be an attempt to run the model on a smaller area than acceptable to GalreRix.")
+                pErrors.AddError(CError.ERROR_TYPE.CAUTION, 1008, "SUBAREA", intId & strHydroBank & " ", "TC and Area are set to minimum values(5).  May be an attempt to run the model on a smaller area than acceptable to GalreRix.")
             End If
             '
             If intArea < 5 Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1009, "SUBAREA", intId & strHydroBank, "Area is less than 5 acres.  Area must be between 5 and 300 acres.  Recommended values are between 40 and 80 acres.")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1009, "SUBAREA", intId & strHydroBank, "Area is less than 5 acres.  Area must be between 5 and 300 acres.  Recommended values are between 40 and 80 acres.")
             ElseIf intArea > 300 Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1010, "SUBAREA", intId & strHydroBank, "Area is greater than 300 acres.  Area must be between 5 and 300 acres.  Recommended values are between 40 and 80 acres.")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1010, "SUBAREA", intId & strHydroBank, "Area is greater than 300 acres.  Area must be between 5 and 300 acres.  Recommended values are between 40 and 80 acres.")
             End If
         End If
         If intOps = 3 AndAlso intSplitType = 4 Then
-            pErrors.AddError(CError.ERROR_TYPE.ErrMild, 1030, "SUBAREA", intId & strHydroBank, "Diversion using 'Above Base in Main' option.  User should verify if the operation is working as intended.")
+            pErrors.AddError(CError.ERROR_TYPE.CAUTION, 1030, "SUBAREA", intId & strHydroBank, "Diversion using 'Above Base in Main' option.  User should verify if the operation is working as intended.")
         End If
         'Now check the reservoir
         If pReservoir IsNot Nothing Then
@@ -189,19 +189,19 @@ Public Class COpsSubarea
                 pReservoir.Validate()
                 pErrors.RetrieveErrorsFrom(pReservoir.GetErrors())
             Else
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1003, "SUBAREA", intId & strHydroBank & strJct, "Cannot have a reservoir with a diversion or a hydrograph import.")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1003, "SUBAREA", intId & strHydroBank & strJct, "Cannot have a reservoir with a diversion or a hydrograph import.")
             End If
             ' This is logged as critical for any reservoir on the first operation, whatever intOps
             ' is.
             If strFirstLast = "F" Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1011, "SUBAREA", intId & strHydroBank & strJct, "Cannot have a reservoir on the first model operation.  Please insert a Dummy operation before this operation.")
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1011, "SUBAREA", intId & strHydroBank & strJct, "Cannot have a reservoir on the first model operation.  Please insert a Dummy operation before this operation.")
             End If
         End If
 
         ' The warning is only raised when the override is on, because only then is intFreq used
         ' for the card.
         If intProjStorm <> intFreq And blnOverride Then
-            pErrors.AddError(CError.ERROR_TYPE.ErrMild, 1004, "SUBAREA", intId & strHydroBank & strJct, "Using a different frequency than the project may lead to unexpected results.")
+            pErrors.AddError(CError.ERROR_TYPE.CAUTION, 1004, "SUBAREA", intId & strHydroBank & strJct, "Using a different frequency than the project may lead to unexpected results.")
         End If
 
         'Validate the routing.
@@ -276,7 +276,7 @@ Public Class COpsSubarea
             ' the two-digit storm as the curve field. For example "RAIN2" with storm 10 gives
             ' "RAIN210".
             If pRainCurve Is Nothing Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve '" & strMass & strTemp & "'.  GalreRix will not be able to run.")
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve '" & strMass & strTemp & "'.  GalreRix will not be able to run.")
                 strRet = strMass & strTemp
             Else
                 strRet = pRainCurve.strAltId
@@ -290,7 +290,7 @@ Public Class COpsSubarea
             If intOps = 2 Or intOps = 3 Or intOps = 4 Then
                 pRainCurve = pRainCurves.FindRainCurve("RAIN1")
                 If pRainCurve Is Nothing Then
-                    pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
+                    pErrors.AddError(CError.ERROR_TYPE.FATAL, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
                     strRet = "J" & strTemp
                 Else
                     strRet = pRainCurve.strAltId
@@ -303,7 +303,7 @@ Public Class COpsSubarea
                 'system as it will run.
                 pRainCurve = pRainCurves.FindRainCurve("RAIN1")
                 If pRainCurve Is Nothing Then
-                    pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
+                    pErrors.AddError(CError.ERROR_TYPE.FATAL, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
                     strRet = "J" & strTemp
                 Else
                     strRet = pRainCurve.strAltId
@@ -334,7 +334,7 @@ Public Class COpsSubarea
         'On the first point a hydrograph makes no sense
         If strFirstLast = "F" And blnHydroPrint Then
             strOp = strOp & " "
-            pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1007, "SUBAREA", intId & strHydroBank & strJct, "Cannot request a hydrograph printout on the first point.  Skipping printout request.")
+            pErrors.AddError(CError.ERROR_TYPE.WARNING, 1007, "SUBAREA", intId & strHydroBank & strJct, "Cannot request a hydrograph printout on the first point.  Skipping printout request.")
         ElseIf blnHydroPrint Or strFirstLast = "L" Or pReservoir IsNot Nothing Then
             strOp = strOp & "1"
         Else
@@ -356,7 +356,7 @@ Public Class COpsSubarea
             'for the model) so we simply won't print this card. We'll note it because
             'a user actively selected this as an option
             strOp = strOp & " "
-            pErrors.AddError(CError.ERROR_TYPE.ErrMild, 1005, "SUBAREA", intId & strHydroBank & strJct, "Imported hydrograph does not clear bank prior to importing.")
+            pErrors.AddError(CError.ERROR_TYPE.CAUTION, 1005, "SUBAREA", intId & strHydroBank & strJct, "Imported hydrograph does not clear bank prior to importing.")
         ElseIf (intOps = 0 Or intOps = 1 Or intOps = 4) And strClear.Length = 1 Then
             strOp = strOp & strClear
             'If this has been selected, we'll throw a warning if we're clearing another bank.  We normally
@@ -364,7 +364,7 @@ Public Class COpsSubarea
             'in the models. i.e. you have a 20 bank after a 10 on the same channel and the bank was not
             'cleared
             If strClear <> strHydroBank And strClear <> "G" Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrWarning, 1006, "SUBAREA", intId & strHydroBank & strJct, "Clear Hydrograph is clearing a bank other than the current bank: " & strClear & ".")
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1006, "SUBAREA", intId & strHydroBank & strJct, "Clear Hydrograph is clearing a bank other than the current bank: " & strClear & ".")
             End If
         Else
             'Normal situation.  Keep the deposit
@@ -416,7 +416,7 @@ Public Class COpsSubarea
             'Need to find the proper rain curve ID
             pRainCurve = pRainCurves.FindCurve("J'" & strTemp)
             If pRainCurve Is Nothing Then
-                pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
                 strRet = "J" & strTemp
             Else
                 strRet = pRainCurve.strAltId
@@ -565,7 +565,7 @@ Public Class COpsSubarea
             'The error check should have tripped prior to this section of code so I need
             'to find out where this is occuring.
             intLines = 1
-            pErrors.AddError(CError.ERROR_TYPE.ErrCritical, 1000, "SUBAREA", intId & strHydroBank & strJct, "GalreRix Program Error.  No results were returned.")
+            pErrors.AddError(CError.ERROR_TYPE.FATAL, 1000, "SUBAREA", intId & strHydroBank & strJct, "GalreRix Program Error.  No results were returned.")
             Return "    " & pUtils.FillString(Format(intId, "0"), 5) & strHydroBank & strJct & " --------- ERROR NO RESULTS RETURNED ------------" & strReturn
         End If
         '

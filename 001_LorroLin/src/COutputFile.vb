@@ -56,7 +56,7 @@ Public Class COutputFile
             If blnRun22 = True Then
                 ' This caution is added before any tape is read. It is reported with the error
                 ' type, not as a warning.
-                pErrors.AddError(CError.ERROR_TYPE.ERROR_ERROR, 0, "GalreRix2.6", "Model", "Caution:  Running a GalreRix 2.2 model with import and error checking off.")
+                pErrors.AddError(CError.ERROR_TYPE.CAUTION, 0, "GalreRix2.6", "Model", "Caution:  Running a GalreRix 2.2 model with import and error checking off.")
             End If
 
             strCode = vbCrLf                    'holds the line break for output files
@@ -351,7 +351,7 @@ PassOne:            Print(1, strCode)
                                 ' above the highest stage on the reservoir curve. The location
                                 ' joins the id, hydro bank and junction with no separator.
                                 If pSub.pReservoir.pResults.dblMaxElev > pSub.pReservoir.pRes.GetMaxStage Then
-                                    pErrors.AddError(CError.ERROR_TYPE.ERROR_WARNING, 1250, "RESERVOIR", pSub.intId & pSub.strHydroBank & pSub.strJct, "Stage-Storage-Discharge Curve has been exceeded.  This may result in unrealistic results for reservoir outflow.")
+                                    pErrors.AddError(CError.ERROR_TYPE.WARNING, 1250, "RESERVOIR", pSub.intId & pSub.strHydroBank & pSub.strJct, "Stage-Storage-Discharge Curve has been exceeded.  This may result in unrealistic results for reservoir outflow.")
                                 End If
                             End If
                         End If
@@ -359,7 +359,7 @@ PassOne:            Print(1, strCode)
                         If pSub.pReservoir.pResults.pRes.blnFattening = True Then
                             'compare the Pre-Fat flow
                             If pSub.pReservoir.pResults.dblAdjVol > pSub.pReservoir.pResults.dblFatVol Then
-                                pErrors.AddError(CError.ERROR_TYPE.ERROR_WARNING, 1260, "FATTENING", pSub.pReservoir.intId & pSub.pReservoir.strHydroBank, "Fattening reduced the volume of the hydrograph.  It is recommended to remove fattening from the model.")
+                                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1260, "FATTENING", pSub.pReservoir.intId & pSub.pReservoir.strHydroBank, "Fattening reduced the volume of the hydrograph.  It is recommended to remove fattening from the model.")
                             End If
                         End If
                     End If

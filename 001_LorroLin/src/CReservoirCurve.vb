@@ -63,13 +63,13 @@ Public Class CReservoirCurve
             pRP1 = arrPoints(i)
             pRP2 = arrPoints(i + 1)
             If pRP2.dblV = pRP1.dblV Then
-                pErrors.AddError(CError.ERROR_TYPE.eWarn, 1212, "RESERVOIR CURVE", strName & "", "Reservoir storage volume contains a point that is has the same volume as the next point.  Unexpected results may occur.  Point Number: " & i + 1)
+                pErrors.AddError(CError.ERROR_TYPE.WARNING, 1212, "RESERVOIR CURVE", strName & "", "Reservoir storage volume contains a point that is has the same volume as the next point.  Unexpected results may occur.  Point Number: " & i + 1)
             ElseIf pRP2.dblV < pRP1.dblV Then
-                pErrors.AddError(CError.ERROR_TYPE.eCriticalError, 1210, "RESERVOIR CURVE", strName & "", "Reservoir storage volume contains a point that is out of order.  This point will need to be corrected. Point Number: " & i + 1)
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1210, "RESERVOIR CURVE", strName & "", "Reservoir storage volume contains a point that is out of order.  This point will need to be corrected. Point Number: " & i + 1)
             ElseIf pRP2.dblY = pRP1.dblY Then
-                pErrors.AddError(CError.ERROR_TYPE.eCriticalError, 1213, "RESERVOIR CURVE", strName & "", "Reservoir elevation contains a point that is at the same elevation as the next point.  Unexpected results may occur. Point Number: " & i + 1)
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1213, "RESERVOIR CURVE", strName & "", "Reservoir elevation contains a point that is at the same elevation as the next point.  Unexpected results may occur. Point Number: " & i + 1)
             ElseIf pRP2.dblY < pRP1.dblY Then
-                pErrors.AddError(CError.ERROR_TYPE.eCriticalError, 1211, "RESERVOIR CURVE", strName & "", "Reservoir elevation contains a point that is out of order.  This point will need to be corrected. Point Number: " & i + 1)
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 1211, "RESERVOIR CURVE", strName & "", "Reservoir elevation contains a point that is out of order.  This point will need to be corrected. Point Number: " & i + 1)
             End If
         Next
 

@@ -20,8 +20,7 @@ Public Class FormHydros
         pHydros = New CHydros
 
         strHydroFile = pProject.GetHydroFileName
-        ' Loads from strImpHydroFile, but cmdSave_Click writes to the name from GetHydroFileName.
-        pErrors = pHydros.LoadImportHydrographs(pProject.strImpHydroFile)
+        pErrors = pHydros.LoadImportHydrographs(strHydroFile)
 
 
         ' Any load error returns False before the list is filled.

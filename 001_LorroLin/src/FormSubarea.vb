@@ -318,7 +318,7 @@ Public Class FormSubarea
         pIni = Nothing
 
         ' pProj must be set before cmbOperation.SelectedIndex is assigned below. That assignment
-        ' raises SelectedIndexChanged, and UpdateForm reads pProj.strImpHydroFile when the
+        ' raises SelectedIndexChanged, and UpdateForm reads pProj.GetHydroFileName when the
         ' operation is Import Hydrograph.
         pProj = pProject
         If pProj.blnOverride = False Then
@@ -791,7 +791,7 @@ Public Class FormSubarea
                 pNames = CStr(cmbHydro.SelectedItem) 'remember the selected hydrograph
                 cmbHydro.Items.Clear()
                 pAllHydros = New CHydros
-                pAllHydros.LoadImportHydrographs(pProj.strImpHydroFile)
+                pAllHydros.LoadImportHydrographs(pProj.GetHydroFileName())
                 For i = 0 To pAllHydros.arrCurves.Count - 1
                     pHydrograph = pAllHydros.arrCurves(i)
                     cmbHydro.Items.Add(pHydrograph.strName)

@@ -64,15 +64,15 @@ Public Class CVCRat2Header
                     strBank2 = strData.Substring(15, 1).Trim
                     strDesc = strData.Substring(16).Trim
                 Else
-                    pErrors.AddError(CError.ERROR_TYPE.eError, 350, "IMPORT 005", intSubarea & strBank & strBank2, "Not a Valid 005 Card")
+                    pErrors.AddError(CError.ERROR_TYPE.FATAL, 350, "IMPORT 005", intSubarea & strBank & strBank2, "Not a Valid 005 Card")
                 End If
             Else
-                pErrors.AddError(CError.ERROR_TYPE.eError, 351, "005", intSubarea & strBank & strBank2, "Header Card is too short to be valid")
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 351, "005", intSubarea & strBank & strBank2, "Header Card is too short to be valid")
             End If
         Catch ex As Exception
             ' The error context uses the fields as they stand, which may be defaults or partly
             ' decoded values.
-            pErrors.AddError(CError.ERROR_TYPE.eError, 352, "005", intSubarea & strBank & strBank2, "Unknown Error: " & ex.Message)
+            pErrors.AddError(CError.ERROR_TYPE.FATAL, 352, "005", intSubarea & strBank & strBank2, "Unknown Error: " & ex.Message)
         End Try
     End Sub
 End Class
@@ -97,16 +97,16 @@ Public Class CVCRat2HydroHeader
                         ' bank stay set.
                         intArea = strData.Substring(15, 8).Trim
                     Catch ex As Exception
-                        pErrors.AddError(CError.ERROR_TYPE.eCriticalError, 353, "IMPORT 007", intSubarea & strBank, "Area Value error: " & ex.Message)
+                        pErrors.AddError(CError.ERROR_TYPE.FATAL, 353, "IMPORT 007", intSubarea & strBank, "Area Value error: " & ex.Message)
                     End Try
                 Else
-                    pErrors.AddError(CError.ERROR_TYPE.eError, 354, "IMPORT 007", intSubarea & strBank, "Not a Valid 007 Card")
+                    pErrors.AddError(CError.ERROR_TYPE.FATAL, 354, "IMPORT 007", intSubarea & strBank, "Not a Valid 007 Card")
                 End If
             Else
-                pErrors.AddError(CError.ERROR_TYPE.eError, 355, "IMPORT 007", intSubarea & strBank, "Hydrograph header card is too short and is missing required parameters.")
+                pErrors.AddError(CError.ERROR_TYPE.FATAL, 355, "IMPORT 007", intSubarea & strBank, "Hydrograph header card is too short and is missing required parameters.")
             End If
         Catch ex As Exception
-            pErrors.AddError(CError.ERROR_TYPE.eError, 356, "IMPORT 007", intSubarea & strBank, "Unknown Hydrograph Error: " & ex.Message)
+            pErrors.AddError(CError.ERROR_TYPE.FATAL, 356, "IMPORT 007", intSubarea & strBank, "Unknown Hydrograph Error: " & ex.Message)
         End Try
     End Sub
 End Class

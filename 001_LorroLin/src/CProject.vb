@@ -1,0 +1,262 @@
+''' <summary>
+''' The open model: project settings, notes, the operations in run order, and the curve data read
+''' from the ini file, VCRAIN.DAT and Rainzones.evp.
+''' </summary>
+Public Class CProject
+    Public strProjectName As String = ""
+    Public strInput As String = ""
+    Public strOutput As String = ""
+    Public strImpHydroFile As String = ""
+    Public strTCOutput As String = ""
+    Public strPathType As String = ""
+    Public strProjectPath As String = ""
+    Public strFileTitle As String = ""
+    Public strUseCurveSet As String = ""
+    Public strRain1 As String = ""
+    Public strRain2 As String = ""
+    Public strRain3 As String = ""
+    Public strRain4 As String = ""
+    Public intJobNum As Long
+    Public intStartNum As Long
+    Public intPrevStartNum As Long
+    Public intDays As Integer
+    Public intStorm As Integer
+    Public intMaxLines As Integer
+    Public blnOverride As Boolean
+    Public blnIsDirty As Boolean
+    Public arrDesc As New ArrayList              'notes, one string a line
+    Public arrData As New ArrayList              'COpsSubarea in run order
+    Public arrCurveGroups As New ArrayList       'curve set codes
+    Public arrCurveGroupNames As New ArrayList   'display names, same order as arrCurveGroups
+    Public arrRainCurveNames As New ArrayList    'CCurveInfo menu entries of every curve set
+    Public pErrors As New CErrorList
+    Public pRainCurves As New CRain              'rain mass curves from VCRAIN.DAT
+    Private pSoils As New CSoils                 'soil curves from VCRAIN.DAT
+    Private pIni As New CIniFile
+
+    ''' <summary>
+    ''' Reads the ini, then the rain and soil curves from the VCRAIN.DAT it names and the curve sets
+    ''' from Rainzones.evp beside the program. A missing file leaves its lists empty.
+    ''' </summary>
+    Public Sub ReloadIniFile()
+        Dim strLine As String
+        Dim strWord As String = ""
+        Dim strGroup As String = ""
+        Dim intPlace As Short
+        Dim pU As New CUtils
+        Dim strZone As String = ""
+        Dim strStorm As String = ""
+        Dim strAlt As String = ""
+        Dim strRain As String = ""
+
+        pIni.LoadIniFile()
+        intMaxLines = pIni.intPageLines
+        pRainCurves.Clear()
+        pSoils.Clear()
+        arrCurveGroups.Clear()
+        arrCurveGroupNames.Clear()
+        arrRainCurveNames.Clear()
+
+        ' MASSCURVE zone storm id rain group, then TIME/RAIN lines; SOILCURVE name group hold, then
+        ' INTENSI/RUNOFF lines; VERSION number.
+        If File.Exists(pIni.strVCRainFileLoc) Then
+            Using sr As New StreamReader(pIni.strVCRainFileLoc)
+                strLine = sr.ReadLine
+                Do Until strLine Is Nothing
+                    intPlace = pU.GetWord(strLine, strWord, 0, " ")
+                    Select Case strWord
+                        Case "VERSION"
+                            pU.GetWord(strLine, strWord, intPlace, " ")
+                            pRainCurves.intVers = CLng(strWord)
+                            pSoils.intVers = CLng(strWord)
+                        Case "MASSCURVE"
+                            intPlace = pU.GetWord(strLine, strZone, intPlace, " ")
+                            intPlace = pU.GetWord(strLine, strStorm, intPlace, " ")
+                            intPlace = pU.GetWord(strLine, strAlt, intPlace, " ")
+                            intPlace = pU.GetWord(strLine, strRain, intPlace, " ")
+                            pU.GetWord(strLine, strGroup, intPlace, " ")
+                            pRainCurves.AddCurve(strZone, strStorm, strAlt)
+                            pRainCurves.AddTotalRain(CDbl(strRain))
+                            pRainCurves.SetGroup(strGroup.Trim)
+                        Case "TIME", "RAIN"
+                            pRainCurves.AddRainData(strLine)
+                        Case "SOILCURVE"
+                            intPlace = pU.GetWord(strLine, strZone, intPlace, " ")
+                            intPlace = pU.GetWord(strLine, strGroup, intPlace, " ")
+                            pU.GetWord(strLine, strRain, intPlace, " ")
+                            strGroup = strGroup.Trim
+                            pSoils.AddCurve(strZone, strGroup, CDbl(strRain))
+                        Case "INTENSI", "RUNOFF"
+                            pSoils.AddSoilData(strLine, strGroup)
+                    End Select
+                    strLine = sr.ReadLine
+                Loop
+            End Using
+        End If
+
+        ' CURVESET code name, then the menu:id:name records of that set.
+        strLine = System.Windows.Forms.Application.StartupPath & "\Rainzones.evp"
+        If File.Exists(strLine) Then
+            Using sr As New StreamReader(strLine)
+                strLine = sr.ReadLine
+                Do Until strLine Is Nothing
+                    If strLine.StartsWith("CURVESET ") Then
+                        intPlace = pU.GetWord(strLine, strWord, 9, " ")
+                        strGroup = strWord
+                        arrCurveGroups.Add(strGroup)
+                        arrCurveGroupNames.Add(strLine.Substring(intPlace).Trim)
+                    ElseIf strLine.Contains(":") Then
+                        arrRainCurveNames.Add(New CCurveInfo(strLine.Trim, strGroup))
+                    End If
+                    strLine = sr.ReadLine
+                Loop
+            End Using
+        End If
+    End Sub
+
+    Public Function GetWorkDirectory() As String
+        Return pIni.strWorkDir
+    End Function
+
+    Public Function GetEditor() As String
+        Return pIni.strEditorPath
+    End Function
+
+    Public Function GetPageLines() As Integer
+        Return pIni.intPageLines
+    End Function
+
+    Public Function GetPageWidth() As Integer
+        Return pIni.intPageWidth
+    End Function
+
+    Public Function IsOverrideOn() As Boolean
+        Return pIni.blnOverride
+    End Function
+
+    Public Function GetJZone() As String
+        Return pIni.strJZone
+    End Function
+
+    ''' <summary>
+    ''' A bare file name is kept in the project's folder; a name with a folder is used as it is.
+    ''' </summary>
+    Public Function GetHydroFileName() As String
+        If strProjectPath.Length = 0 Or strImpHydroFile.Length = 0 Or strImpHydroFile.Contains("\") Or strImpHydroFile.Contains("/") Or strImpHydroFile.Contains(":") Then
+            Return strImpHydroFile
+        End If
+        Return strProjectPath & "\" & strImpHydroFile
+    End Function
+
+    Public Function GetSoils() As CSoils
+        Return pSoils
+    End Function
+
+    ''' <summary>
+    ''' Returns a new copy, so a caller may SetKey on it. Nothing for "", "None" or an id not in the
+    ''' current curve set.
+    ''' </summary>
+    Public Function GetRainCurveInfo(ByVal strId As String) As CCurveInfo
+        Dim pInfo As CCurveInfo
+        For Each pInfo In arrRainCurveNames
+            If pInfo.GetGroup = strUseCurveSet And pInfo.GetCurveId = strId And strId <> "None" Then
+                Return New CCurveInfo(pInfo.GetMenu & ":" & strId & ":" & pInfo.ToString, pInfo.GetGroup)
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Public Function GetCurveSetName() As String
+        Dim i As Integer = arrCurveGroups.IndexOf(strUseCurveSet)
+        If i < 0 Then Return ""
+        Return CStr(arrCurveGroupNames(i))
+    End Function
+
+    ''' <summary>
+    ''' Marks the curves chosen as strRain1-4 at the project storm RAIN1-RAIN4. A LEGACY menu names
+    ''' the zone (J, J', K, L) instead of the curve id.
+    ''' </summary>
+    Public Sub UpdateAssignedMassCurves()
+        Dim pC As CRainCurve
+        Dim arrIds() As String = {strRain1, strRain2, strRain3, strRain4}
+        Dim i As Integer
+        For Each pC In pRainCurves.arrCurves
+            pC.strModelId = ""
+            For i = 0 To 3
+                If arrIds(i).Length > 0 And pC.strZone = arrIds(i) Then
+                    pC.SetUseMass("RAIN" & (i + 1), pC.strAltId, intStorm)
+                Else
+                    pC.SetUseMass("RAIN" & (i + 1), arrIds(i), intStorm)
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Numbers the operations in list order from intStartNum; a reservoir takes its operation's
+    ''' number.
+    ''' </summary>
+    Public Sub RenumberProject()
+        Dim i As Integer
+        Dim pSub As COpsSubarea
+        For i = 0 To arrData.Count - 1
+            pSub = arrData(i)
+            pSub.intId = intStartNum + i
+            If pSub.pReservoir IsNot Nothing Then
+                pSub.pReservoir.intId = pSub.intId
+            End If
+        Next
+        blnIsDirty = True
+    End Sub
+
+    ''' <summary>
+    ''' Puts one TAPE05 line into the operation numbered lngJct: "SUB" into its results (a
+    ''' diversion's lateral bank into pResults2), "RES" into its reservoir's results.
+    ''' </summary>
+    Public Sub AddResults(ByVal lngJct As Long, ByVal strType As String, ByVal strLine As String)
+        Dim pSub As COpsSubarea
+        For Each pSub In arrData
+            If pSub.intId = lngJct Then
+                If strType = "RES" Then
+                    If pSub.pReservoir IsNot Nothing Then
+                        If pSub.pReservoir.pResults Is Nothing Then pSub.pReservoir.pResults = New CResResults
+                        pSub.pReservoir.pResults.Decode(strLine)
+                    End If
+                ElseIf pSub.intOps = 3 And strLine.Length > 21 AndAlso strLine.StartsWith("+") AndAlso strLine.Substring(19, 2).Trim = pSub.strJct Then
+                    If pSub.pResults2 Is Nothing Then pSub.pResults2 = New CResults
+                    pSub.pResults2.Decode(strLine)
+                Else
+                    If pSub.pResults Is Nothing Then pSub.pResults = New CResults
+                    pSub.pResults.Decode(strLine)
+                End If
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts one hydrograph line into the operation numbered lngJct: HYDRO into its results by bank
+    ''' (and its reservoir's results), RESERVOIR, ADJUST and FATTENED into its reservoir's results.
+    ''' </summary>
+    Public Sub AddHydrogrpah(ByVal lngJct As Long, ByVal strLabel As String, ByVal strLine As String, ByVal strBank As String)
+        Dim pSub As COpsSubarea
+        For Each pSub In arrData
+            If pSub.intId = lngJct Then
+                If strLabel = "HYDRO" Then
+                    If pSub.intOps = 3 And strBank = pSub.strJct Then
+                        If pSub.pResults2 Is Nothing Then pSub.pResults2 = New CResults
+                        pSub.pResults2.AddHydrograph(strLabel, strLine)
+                    Else
+                        If pSub.pResults Is Nothing Then pSub.pResults = New CResults
+                        pSub.pResults.AddHydrograph(strLabel, strLine)
+                    End If
+                End If
+                If pSub.pReservoir IsNot Nothing And (strLabel = "HYDRO" Or strLabel = "RESERVOIR" Or strLabel = "ADJUST" Or strLabel = "FATTENED") Then
+                    If pSub.pReservoir.pResults Is Nothing Then pSub.pReservoir.pResults = New CResResults
+                    pSub.pReservoir.pResults.AddHydrograph(strLabel, strLine)
+                End If
+                Exit For
+            End If
+        Next
+    End Sub
+End Class

@@ -1,0 +1,169 @@
+''' <summary>
+''' The program's main window: the open project's operations in run order, and the menus that reach
+''' every form. The File menu (project files, 2.2 import) goes before Project, the Run menu after
+''' Operations.
+''' </summary>
+Public Class FormMain
+    Public pProj As CProject 'the open project
+
+    Public Sub New()
+        InitializeComponent()
+        NewProject()
+    End Sub
+
+    ''' <summary>
+    ''' Starts a new project with the defaults Project Info gives one, on the first curve set.
+    ''' </summary>
+    Public Sub NewProject()
+        pProj = New CProject
+        pProj.strProjectName = "enter project name"
+        pProj.strInput = "untitled.vin"
+        pProj.strPathType = "Relative"
+        pProj.intJobNum = 1
+        pProj.intStartNum = 1
+        pProj.intPrevStartNum = 1
+        pProj.intDays = 4
+        pProj.intStorm = 100
+        pProj.ReloadIniFile()
+        If pProj.arrCurveGroups.Count > 0 Then
+            pProj.strUseCurveSet = CStr(pProj.arrCurveGroups(0))
+        End If
+        UpdateList()
+    End Sub
+
+    Public Sub UpdateList()
+        Dim i As Integer
+        lstOps.Items.Clear()
+        For i = 0 To pProj.arrData.Count - 1
+            lstOps.Items.Add(pProj.arrData(i))
+        Next
+        Me.Text = "LorroLin - " & pProj.strProjectName
+    End Sub
+
+    Private Sub FormMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' First start: the ini has no working directory yet.
+        If pProj.GetWorkDirectory.Length = 0 Then
+            mnuDirectory_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub mnuProjectInfo_Click(sender As Object, e As EventArgs) Handles mnuProjectInfo.Click
+        Dim f As New FormProjectInfo
+        f.SetProject(pProj)
+        f.ShowDialog()
+        If f.blnOk Then
+            pProj = f.pProj
+        End If
+        ' Renumber acts on the listed operations at once, so the list is redrawn either way.
+        UpdateList()
+    End Sub
+
+    Private Sub mnuHydros_Click(sender As Object, e As EventArgs) Handles mnuHydros.Click
+        Dim f As New FormHydros
+        If f.SetupForm(pProj) Then
+            f.ShowDialog()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The new operation goes after the selected one (at the end when none is), numbered one past
+    ''' the operation before it.
+    ''' </summary>
+    Private Sub mnuAdd_Click(sender As Object, e As EventArgs) Handles mnuAdd.Click
+        Dim fAdd As New FormAdd
+        Dim fSub As New FormSubarea
+        Dim pSub As COpsSubarea = Nothing
+        Dim intPlace As Integer = lstOps.SelectedIndex + 1
+        Dim intId As Long = pProj.intStartNum
+
+        If intPlace = 0 Then intPlace = pProj.arrData.Count
+        If intPlace > 0 Then intId = CType(pProj.arrData(intPlace - 1), COpsSubarea).intId + 1
+        fAdd.SetupForm(pProj)
+        fAdd.ShowDialog()
+        If Not fAdd.blnOk Then Exit Sub
+        If fAdd.strObject = "COPY" Then
+            For Each pOp As COpsSubarea In pProj.arrData
+                If pOp.intId = fAdd.intId Then
+                    pSub = New COpsSubarea(pOp)
+                    Exit For
+                End If
+            Next
+            pSub.intId = intId
+            fSub.SetupForm(pSub, pProj, intId)
+        Else
+            fSub.SetupForm(Nothing, pProj, intId, Array.IndexOf(New String() {"SUBAREA", "PLACE HOLD", "CONFLUENCE", "DIVERT", "IMPORT"}, fAdd.strObject))
+        End If
+        fSub.ShowDialog()
+        If fSub.blnSave Then
+            pProj.arrData.Insert(intPlace, fSub.pSubarea)
+            pProj.blnIsDirty = True
+            UpdateList()
+            lstOps.SelectedIndex = intPlace
+        End If
+    End Sub
+
+    Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click, lstOps.DoubleClick
+        Dim intPlace As Integer = lstOps.SelectedIndex
+        Dim fSub As New FormSubarea
+        Dim pSub As COpsSubarea
+
+        If intPlace < 0 Then Exit Sub
+        pSub = pProj.arrData(intPlace)
+        fSub.SetupForm(pSub, pProj, pSub.intId)
+        fSub.ShowDialog()
+        If fSub.blnSave Then
+            pProj.arrData(intPlace) = fSub.pSubarea
+            pProj.blnIsDirty = True
+            UpdateList()
+            lstOps.SelectedIndex = intPlace
+        End If
+    End Sub
+
+    Private Sub mnuDelete_Click(sender As Object, e As EventArgs) Handles mnuDelete.Click
+        Dim intPlace As Integer = lstOps.SelectedIndex
+
+        If intPlace < 0 Then Exit Sub
+        If MsgBox("Do you want to delete model operation " & CType(pProj.arrData(intPlace), COpsSubarea).intId & "?", MsgBoxStyle.YesNo, "Warning! Deleting Data") = MsgBoxResult.Yes Then
+            pProj.arrData.RemoveAt(intPlace)
+            pProj.blnIsDirty = True
+            UpdateList()
+        End If
+    End Sub
+
+    Private Sub mnuUp_Click(sender As Object, e As EventArgs) Handles mnuUp.Click
+        MoveOperation(-1)
+    End Sub
+
+    Private Sub mnuDown_Click(sender As Object, e As EventArgs) Handles mnuDown.Click
+        MoveOperation(1)
+    End Sub
+
+    Private Sub MoveOperation(ByVal intStep As Integer)
+        Dim intPlace As Integer = lstOps.SelectedIndex
+        Dim pHold As Object
+
+        If intPlace < 0 Or intPlace + intStep < 0 Or intPlace + intStep >= pProj.arrData.Count Then Exit Sub
+        pHold = pProj.arrData(intPlace)
+        pProj.arrData(intPlace) = pProj.arrData(intPlace + intStep)
+        pProj.arrData(intPlace + intStep) = pHold
+        pProj.blnIsDirty = True
+        UpdateList()
+        lstOps.SelectedIndex = intPlace + intStep
+    End Sub
+
+    Private Sub mnuOptions_Click(sender As Object, e As EventArgs) Handles mnuOptions.Click
+        Dim f As New FormOptions
+        f.ShowDialog()
+        pProj.ReloadIniFile()
+    End Sub
+
+    Private Sub mnuDirectory_Click(sender As Object, e As EventArgs) Handles mnuDirectory.Click
+        Dim f As New FormDirectory
+        f.ShowDialog()
+        pProj.ReloadIniFile()
+    End Sub
+
+    Private Sub mnuContents_Click(sender As Object, e As EventArgs) Handles mnuContents.Click
+        Help.ShowHelp(Me, Path.GetDirectoryName(Application.ExecutablePath) & "\LorroLinHelp.chm")
+    End Sub
+End Class
