@@ -15,6 +15,17 @@ Partial Class FormMain
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImport22 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRun As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunModel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewHydros As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRun22 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuProject As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuProjectInfo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHydros As System.Windows.Forms.ToolStripMenuItem
@@ -36,6 +47,17 @@ Partial Class FormMain
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MainMenu = New System.Windows.Forms.MenuStrip()
+        Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuNew = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuOpen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSave = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSaveAs = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuImport22 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuRun = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuRunModel = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewHydros = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuRun22 = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuProject = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuProjectInfo = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHydros = New System.Windows.Forms.ToolStripMenuItem()
@@ -56,12 +78,47 @@ Partial Class FormMain
         '
         'MainMenu
         '
-        ' The File menu goes before Project and the Run menu after Operations.
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuProject, Me.mnuOps, Me.mnuTools, Me.mnuHelp})
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProject, Me.mnuOps, Me.mnuRun, Me.mnuTools, Me.mnuHelp})
         Me.MainMenu.Location = New System.Drawing.Point(0, 0)
         Me.MainMenu.Name = "MainMenu"
         Me.MainMenu.Size = New System.Drawing.Size(640, 24)
         Me.MainMenu.TabIndex = 0
+        '
+        'mnuFile
+        '
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNew, Me.mnuOpen, Me.mnuSave, Me.mnuSaveAs, Me.mnuImport22, Me.mnuExit})
+        Me.mnuFile.Name = "mnuFile"
+        Me.mnuFile.Text = "&File"
+        '
+        'mnuNew
+        '
+        Me.mnuNew.Name = "mnuNew"
+        Me.mnuNew.Text = "&New"
+        '
+        'mnuOpen
+        '
+        Me.mnuOpen.Name = "mnuOpen"
+        Me.mnuOpen.Text = "&Open..."
+        '
+        'mnuSave
+        '
+        Me.mnuSave.Name = "mnuSave"
+        Me.mnuSave.Text = "&Save"
+        '
+        'mnuSaveAs
+        '
+        Me.mnuSaveAs.Name = "mnuSaveAs"
+        Me.mnuSaveAs.Text = "Save &As..."
+        '
+        'mnuImport22
+        '
+        Me.mnuImport22.Name = "mnuImport22"
+        Me.mnuImport22.Text = "&Import GalreRix 2.2 Model..."
+        '
+        'mnuExit
+        '
+        Me.mnuExit.Name = "mnuExit"
+        Me.mnuExit.Text = "E&xit"
         '
         'mnuProject
         '
@@ -109,6 +166,27 @@ Partial Class FormMain
         '
         Me.mnuDown.Name = "mnuDown"
         Me.mnuDown.Text = "Move D&own"
+        '
+        'mnuRun
+        '
+        Me.mnuRun.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuRunModel, Me.mnuViewHydros, Me.mnuRun22})
+        Me.mnuRun.Name = "mnuRun"
+        Me.mnuRun.Text = "&Run"
+        '
+        'mnuRunModel
+        '
+        Me.mnuRunModel.Name = "mnuRunModel"
+        Me.mnuRunModel.Text = "&Run Model"
+        '
+        'mnuViewHydros
+        '
+        Me.mnuViewHydros.Name = "mnuViewHydros"
+        Me.mnuViewHydros.Text = "&View Hydrographs..."
+        '
+        'mnuRun22
+        '
+        Me.mnuRun22.Name = "mnuRun22"
+        Me.mnuRun22.Text = "Run GalreRix &2.2 Model File..."
         '
         'mnuTools
         '

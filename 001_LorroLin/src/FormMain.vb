@@ -1,7 +1,6 @@
 ''' <summary>
 ''' The program's main window: the open project's operations in run order, and the menus that reach
-''' every form. The File menu (project files, 2.2 import) goes before Project, the Run menu after
-''' Operations.
+''' every form.
 ''' </summary>
 Public Class FormMain
     Public pProj As CProject 'the open project
