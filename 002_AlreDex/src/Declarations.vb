@@ -31,10 +31,10 @@ Friend Class Watershed
     End Sub
 
     ''' <summary>
-    ''' The slot is set to Nothing, not removed, so the other watersheds keep their indexes.
+    ''' The later watersheds move down one slot, so the array stays dense and in tree order.
     ''' </summary>
     Public Sub DeleteWatershed(ByVal ws As Long)
-        Dim isa As Long, ifp As Long
+        Dim isa As Long, ifp As Long, iws As Long
 
         For isa = 0 To Watersheds(ws).NumAreas - 1
             For ifp = 0 To Watersheds(ws).Areas(isa).NumPaths - 1
@@ -43,7 +43,10 @@ Friend Class Watershed
             Watersheds(ws).Areas(isa) = Nothing
         Next
 
-        Watersheds(ws) = Nothing
+        For iws = ws To NumWatersheds - 2
+            Watersheds(iws) = Watersheds(iws + 1)
+        Next
+        Watersheds(NumWatersheds - 1) = Nothing
         NumWatersheds -= 1
 
 
@@ -129,16 +132,19 @@ Friend Class SubArea
     End Sub   
 
     ''' <summary>
-    ''' The slot is cleared, not removed, so the later sub-areas keep their indexes.
+    ''' The later sub-areas move down one slot, so the array stays dense and in tree order.
     ''' </summary>
     Public Sub DeleteSubArea(ByVal ws As Long, ByVal sb As Long)
-        Dim ifp As Long
+        Dim ifp As Long, isa As Long
 
         For ifp = 0 To Watersheds(ws).Areas(sb).NumPaths - 1
             Watersheds(ws).Areas(sb).Paths(ifp) = Nothing
         Next
 
-        Watersheds(ws).Areas(sb) = Nothing
+        For isa = sb To Watersheds(ws).NumAreas - 2
+            Watersheds(ws).Areas(isa) = Watersheds(ws).Areas(isa + 1)
+        Next
+        Watersheds(ws).Areas(Watersheds(ws).NumAreas - 1) = Nothing
         Watersheds(ws).NumAreas -= 1
 
     End Sub

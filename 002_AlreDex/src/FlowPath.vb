@@ -68,9 +68,12 @@ Friend Class FlowPath
     End Sub
     Public Sub DeleteFlowPath(ByVal ws As Long, ByVal sb As Long, ByVal fp As Long)
 
-        ' The slot is cleared rather than removed, so later paths keep their indices while
-        ' NumPaths drops by one.
-        TcEngine.Watersheds(ws).Areas(sb).Paths(fp) = Nothing
+        ' The later paths move down one slot, so the array stays dense and in tree order.
+        Dim ifp As Long
+        For ifp = fp To TcEngine.Watersheds(ws).Areas(sb).NumPaths - 2
+            TcEngine.Watersheds(ws).Areas(sb).Paths(ifp) = TcEngine.Watersheds(ws).Areas(sb).Paths(ifp + 1)
+        Next
+        TcEngine.Watersheds(ws).Areas(sb).Paths(TcEngine.Watersheds(ws).Areas(sb).NumPaths - 1) = Nothing
         TcEngine.Watersheds(ws).Areas(sb).NumPaths -= 1
     End Sub
     ''' <summary>

@@ -66,6 +66,9 @@ Public Class Form1
         myFormLibrary.Form1 = Me
 
         TcEngine.TheAppDirectory = System.AppDomain.CurrentDomain.BaseDirectory
+        TcEngine.UpdateDate(dtpDate.Value)
+        CreateSubAreaGrid()
+        CreateFlowPathGrid()
 
         SaveChanges = False
 
@@ -985,8 +988,8 @@ Public Class Form1
         txtProject.Enabled = False
         dtpDate.Enabled = False
 
-        ' Each watershed is removed by its index, and the count is zeroed afterwards.
-        For i = 0 To TcEngine.NumWatersheds - 1
+        ' Each watershed is removed by its index, last first, and the count is zeroed afterwards.
+        For i = TcEngine.NumWatersheds - 1 To 0 Step -1
             TcEngine.Watersheds(i).DeleteWatershed(i)
         Next i
         TcEngine.NumWatersheds = 0

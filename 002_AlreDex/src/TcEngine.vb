@@ -1222,11 +1222,10 @@ GotOutOfThisMess:
             ' after curve 3.
             If SD(k).SoilID = SoilID1 And SD(k + 1).SoilID = SoilID2 Then
                 For m = 0 To SD(k).NumIntensity - 2
-                    ' Both comparisons are strict. An intensity equal to a tabulated value, or
-                    ' outside the table, finds no bracket; x and y then stay zero and the result
-                    ' is NaN, not an exception. The same happens when no adjacent pair of curves
-                    ' is found.
-                    If SD(k).Intensity(m) < Intensity And SD(k).Intensity(m + 1) > Intensity Then
+                    ' An intensity outside the table finds no bracket; x and y then stay zero and
+                    ' the result is NaN, not an exception. The same happens when no adjacent pair
+                    ' of curves is found.
+                    If SD(k).Intensity(m) <= Intensity And SD(k).Intensity(m + 1) > Intensity Then
                         ' this works because the soil intensity entries are parallel (each column corresponds)
                         x1 = SD(k).Intensity(m)
                         x2 = SD(k).Intensity(m + 1)
@@ -1236,7 +1235,7 @@ GotOutOfThisMess:
                     End If
                 Next
                 For m = 0 To SD(k + 1).NumIntensity - 2
-                    If SD(k + 1).Intensity(m) < Intensity And SD(k + 1).Intensity(m + 1) > Intensity Then
+                    If SD(k + 1).Intensity(m) <= Intensity And SD(k + 1).Intensity(m + 1) > Intensity Then
                         x3 = SD(k + 1).Intensity(m)
                         x4 = SD(k + 1).Intensity(m + 1)
                         y3 = SD(k + 1).Runoff(m)
