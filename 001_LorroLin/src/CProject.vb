@@ -210,6 +210,159 @@ Public Class CProject
     End Sub
 
     ''' <summary>
+    ''' Writes the project file: a PROGRAM LORROLIN line, then one line a record, keyword first and
+    ''' values tab-separated: PROJECT, a NOTE a note line, and for each operation in order OPERATION,
+    ''' its ROUTING, LATERAL and RESERVOIR with a POINT (stage, storage, discharge) a table row.
+    ''' Results are not saved.
+    ''' </summary>
+    Public Sub SaveProject(ByVal strFile As String)
+        Using sw As New StreamWriter(strFile)
+            sw.WriteLine("PROGRAM LORROLIN")
+            sw.WriteLine(Join(New Object() {"PROJECT", strProjectName, intJobNum, intStartNum, intPrevStartNum, intDays, intStorm, blnOverride, strPathType, strOutput, strImpHydroFile, strTCOutput, strUseCurveSet, strRain1, strRain2, strRain3, strRain4}, vbTab))
+            For Each strNote As String In arrDesc
+                sw.WriteLine("NOTE" & vbTab & strNote)
+            Next
+            For Each pSub As COpsSubarea In arrData
+                With pSub
+                    sw.WriteLine(Join(New Object() {"OPERATION", .intId, .intOps, .strHydroBank, .strJct, .strDesc, .strSoil, .strMass, .intProjStorm, .intFreq, .intTC, .intImp, .intArea, .blnHydroPrint, .blnConfPrint, .strClear, .intSplitType, .intSplit, .blnClearLateral, .strHydro}, vbTab))
+                End With
+                WriteRouting(sw, "ROUTING", pSub.pRouting)
+                WriteRouting(sw, "LATERAL", pSub.pRouting2)
+                If pSub.pReservoir IsNot Nothing Then
+                    With pSub.pReservoir
+                        sw.WriteLine(Join(New Object() {"RESERVOIR", .intId, .strHydroBank, .strDesc, .blnReservoir, .dblSpillway, .dblFreeboard, .dblAdjust, .intAcres, .intFatten, .dblRain, .intScs, .dblRunoff}, vbTab))
+                        For Each pPoint As CCurvePoint In .pRes.arrPoints
+                            sw.WriteLine(Join(New Object() {"POINT", pPoint.dblY, pPoint.dblV, pPoint.dblZ}, vbTab))
+                        Next
+                    End With
+                End If
+            Next
+        End Using
+        SetFileName(strFile)
+        blnIsDirty = False
+    End Sub
+
+    Private Sub WriteRouting(ByVal sw As StreamWriter, ByVal strKey As String, ByVal pRout As COpsRouting)
+        If pRout Is Nothing Then Exit Sub
+        With pRout
+            sw.WriteLine(Join(New Object() {strKey, .intType, .intLength, .dblSlope, .dblDiameter, .intWidth, .blnForceStreet, .dblSideProj, .dblSideN, .dblBottomN, .intMaxVel, .intMaxDepth}, vbTab))
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Reads a file SaveProject wrote into this project, which should be new. False when the file
+    ''' is not a LorroLin project.
+    ''' </summary>
+    Public Function OpenProject(ByVal strFile As String) As Boolean
+        Dim strLine As String
+        Dim arrWords() As String
+        Dim pSub As COpsSubarea = Nothing
+        Dim pRout As COpsRouting
+
+        Try
+            Using sr As New StreamReader(strFile)
+                If sr.ReadLine <> "PROGRAM LORROLIN" Then Return False
+                strLine = sr.ReadLine
+                Do Until strLine Is Nothing
+                    arrWords = Split(strLine, vbTab)
+                    Select Case arrWords(0)
+                        Case "PROJECT"
+                            strProjectName = arrWords(1)
+                            intJobNum = arrWords(2)
+                            intStartNum = arrWords(3)
+                            intPrevStartNum = arrWords(4)
+                            intDays = arrWords(5)
+                            intStorm = arrWords(6)
+                            blnOverride = arrWords(7)
+                            strPathType = arrWords(8)
+                            strOutput = arrWords(9)
+                            strImpHydroFile = arrWords(10)
+                            strTCOutput = arrWords(11)
+                            strUseCurveSet = arrWords(12)
+                            strRain1 = arrWords(13)
+                            strRain2 = arrWords(14)
+                            strRain3 = arrWords(15)
+                            strRain4 = arrWords(16)
+                        Case "NOTE"
+                            arrDesc.Add(arrWords(1))
+                        Case "OPERATION"
+                            pSub = New COpsSubarea(CInt(arrWords(8)))
+                            With pSub
+                                .intId = arrWords(1)
+                                .intOps = arrWords(2)
+                                .strHydroBank = arrWords(3)
+                                .strJct = arrWords(4)
+                                .strDesc = arrWords(5)
+                                .strSoil = arrWords(6)
+                                .strMass = arrWords(7)
+                                .intFreq = arrWords(9)
+                                .intTC = arrWords(10)
+                                .intImp = arrWords(11)
+                                .intArea = arrWords(12)
+                                .blnHydroPrint = arrWords(13)
+                                .blnConfPrint = arrWords(14)
+                                .strClear = arrWords(15)
+                                .intSplitType = arrWords(16)
+                                .intSplit = arrWords(17)
+                                .blnClearLateral = arrWords(18)
+                                .strHydro = arrWords(19)
+                            End With
+                            arrData.Add(pSub)
+                        Case "ROUTING", "LATERAL"
+                            pRout = New COpsRouting
+                            With pRout
+                                .intType = arrWords(1)
+                                .intLength = arrWords(2)
+                                .dblSlope = arrWords(3)
+                                .dblDiameter = arrWords(4)
+                                .intWidth = arrWords(5)
+                                .blnForceStreet = arrWords(6)
+                                .dblSideProj = arrWords(7)
+                                .dblSideN = arrWords(8)
+                                .dblBottomN = arrWords(9)
+                                .intMaxVel = arrWords(10)
+                                .intMaxDepth = arrWords(11)
+                            End With
+                            pSub.AddRouting(pRout, arrWords(0) = "LATERAL")
+                        Case "RESERVOIR"
+                            pSub.AddReservoir(New COpsReservoir)
+                            With pSub.pReservoir
+                                .intId = arrWords(1)
+                                .strHydroBank = arrWords(2)
+                                .strDesc = arrWords(3)
+                                .blnReservoir = arrWords(4)
+                                .dblSpillway = arrWords(5)
+                                .dblFreeboard = arrWords(6)
+                                .dblAdjust = arrWords(7)
+                                .intAcres = arrWords(8)
+                                .intFatten = arrWords(9)
+                                .dblRain = arrWords(10)
+                                .intScs = arrWords(11)
+                                .dblRunoff = arrWords(12)
+                            End With
+                        Case "POINT"
+                            pSub.pReservoir.pRes.arrPoints.Add(New CCurvePoint(0, arrWords(1), arrWords(3), 0, arrWords(2)))
+                    End Select
+                    strLine = sr.ReadLine
+                Loop
+            End Using
+        Catch ex As Exception
+            Return False
+        End Try
+        SetFileName(strFile)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The project is known by its file from here on: relative files are kept beside it.
+    ''' </summary>
+    Private Sub SetFileName(ByVal strFile As String)
+        strInput = strFile
+        strProjectPath = Path.GetDirectoryName(strFile)
+        strFileTitle = Path.GetFileNameWithoutExtension(strFile)
+    End Sub
+
+    ''' <summary>
     ''' Puts one TAPE05 line into the operation numbered lngJct: "SUB" into its results (a
     ''' diversion's lateral bank into pResults2), "RES" into its reservoir's results.
     ''' </summary>

@@ -39,6 +39,71 @@ Public Class FormMain
         Me.Text = "LorroLin - " & pProj.strProjectName
     End Sub
 
+    Friend OpenDlg As New OpenFileDialog With {.Filter = "LorroLin Project (*.vin)|*.vin|All Files (*.*)|*.*"}
+    Friend SaveDlg As New SaveFileDialog With {.Filter = "LorroLin Project (*.vin)|*.vin", .DefaultExt = "vin"}
+
+    ''' <summary>
+    ''' Asks to save unsaved changes first. False when the user cancels, here or in Save As.
+    ''' </summary>
+    Private Function SaveChanges() As Boolean
+        If Not pProj.blnIsDirty Then Return True
+        Select Case MsgBox("Do you want to save the changes to " & pProj.strInput & "?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "LorroLin")
+            Case MsgBoxResult.Yes
+                Return SaveProject(False)
+            Case MsgBoxResult.No
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Save As, and Save of a project that has no file yet, ask for the file name.
+    ''' </summary>
+    Private Function SaveProject(ByVal blnAsk As Boolean) As Boolean
+        If blnAsk Or pProj.strProjectPath.Length = 0 Then
+            SaveDlg.FileName = pProj.strInput
+            If SaveDlg.ShowDialog() <> DialogResult.OK Then Return False
+            pProj.strInput = SaveDlg.FileName
+        End If
+        pProj.SaveProject(pProj.strInput)
+        Return True
+    End Function
+
+    Private Sub mnuNew_Click(sender As Object, e As EventArgs) Handles mnuNew.Click
+        If SaveChanges() Then NewProject()
+    End Sub
+
+    ''' <summary>
+    ''' The file is read into a new project, so one that is not a project leaves the open one as it is.
+    ''' </summary>
+    Private Sub mnuOpen_Click(sender As Object, e As EventArgs) Handles mnuOpen.Click
+        Dim pNew As New CProject
+        If Not SaveChanges() OrElse OpenDlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If Not pNew.OpenProject(OpenDlg.FileName) Then
+            MsgBox(OpenDlg.FileName & " is not a LorroLin project.", MsgBoxStyle.Exclamation, "Open Project")
+            Exit Sub
+        End If
+        pProj = pNew
+        pProj.ReloadIniFile()
+        UpdateList()
+    End Sub
+
+    Private Sub mnuSave_Click(sender As Object, e As EventArgs) Handles mnuSave.Click
+        SaveProject(False)
+    End Sub
+
+    Private Sub mnuSaveAs_Click(sender As Object, e As EventArgs) Handles mnuSaveAs.Click
+        SaveProject(True)
+    End Sub
+
+    Private Sub mnuExit_Click(sender As Object, e As EventArgs) Handles mnuExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub FormMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = Not SaveChanges()
+    End Sub
+
     Private Sub FormMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' First start: the ini has no working directory yet.
         If pProj.GetWorkDirectory.Length = 0 Then
@@ -53,6 +118,8 @@ Public Class FormMain
         If f.blnOk Then
             pProj = f.pProj
         End If
+        ' A Renumber changes the listed operations even when the dialog is then cancelled.
+        If f.pProj.blnIsDirty Then pProj.blnIsDirty = True
         ' Renumber acts on the listed operations at once, so the list is redrawn either way.
         UpdateList()
     End Sub
