@@ -232,7 +232,7 @@ PassOne:            Print(1, strCode)
                             pProj.AddResults(lngJct, "RES", strOut)
                         ElseIf strQNode = "P" Then
                             'add a new P error
-                            pErrors.AddGalreRixError(strOut)
+                            pErrors.AddGalreRixError(strOut.Substring(1))
                         End If
                     End If
                 End While

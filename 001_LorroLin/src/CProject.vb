@@ -259,4 +259,58 @@ Public Class CProject
             End If
         Next
     End Sub
+
+    Public Function IsDebugOn() As Boolean
+        Return pIni.blnDebug
+    End Function
+
+    ''' <summary>
+    ''' Writes the model deck to strFile: each operation's header, an import operation's hydrograph
+    ''' (007/008), its cards (with its reservoir's and lateral card), then the soil cards of the curve
+    ''' set and the rain cards of the curves the 006/116 cards name at the project storm. The errors
+    ''' of the operations and their reservoirs are collected in pErrors.
+    ''' </summary>
+    Public Sub WriteModelFile(ByVal strFile As String)
+        Dim pSub As COpsSubarea
+        Dim pHydros As New CHydros
+        Dim pHydro As CHydrograph
+        Dim pC As CCurve
+        Dim arrRain As New ArrayList
+        Dim strFL As String
+        Dim strCards As String
+        Dim strLine As String
+        Dim i As Integer
+
+        UpdateAssignedMassCurves()
+        pErrors.Clear()
+        If strImpHydroFile.Length > 0 Then pHydros.LoadImportHydrographs(GetHydroFileName)
+        FileOpen(1, strFile, OpenMode.Output)
+        For i = 0 To arrData.Count - 1
+            pSub = arrData(i)
+            strFL = If(i = 0, "F", If(i = arrData.Count - 1, "L", ""))
+            PrintLine(1, pSub.CreateHeader(intJobNum))
+            If pSub.intOps = 4 Then
+                pHydro = pHydros.LinkHydrograph(pSub.strHydro, pSub.intId, pSub.strHydroBank, pSub.intArea, intJobNum)
+                If pHydro IsNot Nothing Then Print(1, pHydro.CreatOutput(CHydrograph.OutputType.GalreRix2Card))
+            End If
+            strCards = pSub.CreateCard(intJobNum, strFL, pRainCurves, blnOverride)
+            Print(1, strCards)
+            pErrors.RetrieveErrorsFrom(pSub.GetErrors)
+            If pSub.pReservoir IsNot Nothing Then pErrors.RetrieveErrorsFrom(pSub.pReservoir.GetErrors)
+            For Each strLine In Split(strCards & "", vbCrLf)
+                If strLine.Length > 30 AndAlso (strLine.StartsWith("006") Or strLine.StartsWith("116")) Then
+                    For Each pC In pRainCurves.arrCurves
+                        If CType(pC, CRainCurve).strAltId = strLine.Substring(28, 3) And CType(pC, CRainCurve).intStorm = intStorm And Not arrRain.Contains(pC) Then arrRain.Add(pC)
+                    Next
+                End If
+            Next
+        Next
+        For Each pC In pSoils.arrCurves
+            If pC.strCurveGroup = strUseCurveSet Then Print(1, CType(pC, CSoilCurve).CreateCard())
+        Next
+        For Each pC In arrRain
+            Print(1, CType(pC, CRainCurve).CreateCard())
+        Next
+        FileClose(1)
+    End Sub
 End Class

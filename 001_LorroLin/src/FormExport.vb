@@ -58,7 +58,7 @@ Public Class FormExport
 				cmbHydros.Items.Add("Pre-Adj")
 				cmbHydros.Items.Add("Inflow")
 				cmbHydros.Items.Add("Outflow")
-				cmbHydros.Items.Add("Stage")
+				cmbHydros.Items.Add("Elevation")
             ElseIf pResCurve.blnFattening Then
                 cmbHydros.Items.Add("Pre-Adj")
                 cmbHydros.Items.Add("Pre-Fat")

@@ -150,6 +150,76 @@ Public Class FormMain
         lstOps.SelectedIndex = intPlace + intStep
     End Sub
 
+    ''' <summary>
+    ''' Writes GalreRix.dat from the project into the work directory and runs it, unless an
+    ''' operation has a fatal error.
+    ''' </summary>
+    Private Sub mnuRunModel_Click(sender As Object, e As EventArgs) Handles mnuRunModel.Click
+        pProj.WriteModelFile(pProj.GetWorkDirectory & "\GalreRix.dat")
+        If pProj.pErrors.GetMaxError = CError.ERROR_TYPE.FATAL Then
+            ShowErrors(pProj.pErrors)
+        Else
+            RunModelFile()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Runs the engine on the GalreRix.dat in the work directory, writes the report from its tapes
+    ''' (blnRun22 for a GalreRix 2.2 deck run as it is) and shows the run's errors and warnings. The
+    ''' intermediate files are removed afterwards unless the ini's debug setting is on.
+    ''' </summary>
+    Public Sub RunModelFile(Optional ByVal blnRun22 As Boolean = False)
+        Dim strWork As String = pProj.GetWorkDirectory
+        Dim strFile As String = pProj.strOutput
+        Dim pOut As COutputFile
+        Dim pInfo As ProcessStartInfo
+        Dim i As Integer
+
+        If strFile.Length = 0 Or (pProj.strPathType = "Relative" And pProj.strProjectPath.Length = 0) Then
+            MsgBox("Save the project and name its output file in Project Info before running the model.", MsgBoxStyle.OkOnly, "Run Model")
+            Exit Sub
+        End If
+        If pProj.strPathType = "Relative" Then strFile = pProj.strProjectPath & "\" & strFile
+        For i = 4 To 7
+            File.Delete(strWork & "\TAPE0" & i)
+        Next
+        Try
+            pInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GalreRix.exe"))
+            pInfo.WorkingDirectory = strWork
+            pInfo.UseShellExecute = False
+            Process.Start(pInfo).WaitForExit()
+        Catch ex As Exception
+            MsgBox("Unable to run GalreRix.exe: " & ex.Message, MsgBoxStyle.Critical, "Error")
+            Exit Sub
+        End Try
+        For Each pSub As COpsSubarea In pProj.arrData
+            pSub.pResults = Nothing
+            pSub.pResults2 = Nothing
+            If pSub.pReservoir IsNot Nothing Then pSub.pReservoir.pResults = Nothing
+        Next
+        pOut = New COutputFile(pProj)
+        pOut.CreateOutput(strFile, pProj, blnRun22)
+        If pOut.pErrors.GetErrorCount > 0 Then ShowErrors(pOut.pErrors)
+        If Not pProj.IsDebugOn Then
+            For i = 4 To 7
+                File.Delete(strWork & "\TAPE0" & i)
+            Next
+            File.Delete(strWork & "\GalreRix.dat")
+        End If
+    End Sub
+
+    Public Sub ShowErrors(ByVal pErrors As CErrorList)
+        Dim f As New FormErrors
+        f.SetErrors(pErrors, pProj)
+        f.ShowDialog()
+    End Sub
+
+    Private Sub mnuViewHydros_Click(sender As Object, e As EventArgs) Handles mnuViewHydros.Click
+        Dim f As New FormViewHydros
+        f.SetupForm(pProj)
+        f.ShowDialog()
+    End Sub
+
     Private Sub mnuOptions_Click(sender As Object, e As EventArgs) Handles mnuOptions.Click
         Dim f As New FormOptions
         f.ShowDialog()

@@ -118,7 +118,7 @@ Public Class FormViewHydros
                     cmbHydro.Items.Add("Pre-Adj")
                     cmbHydro.Items.Add("Inflow")
                     cmbHydro.Items.Add("Outflow")
-                    cmbHydro.Items.Add("Stage")
+                    cmbHydro.Items.Add("Elevation")
                 ElseIf pResp.blnFattening Then
                     cmbHydro.Items.Add("Pre-Adj")
                     cmbHydro.Items.Add("Pre-Fat")
