@@ -104,6 +104,10 @@ Public Class ProjectFileTests
         Assert.Equal({105.0, 100.0, 110.0}, From p As CCurvePoint In pSub.pReservoir.pRes.arrPoints Select p.dblY)
         Assert.Equal({2.5, 0.0, 6.125}, From p As CCurvePoint In pSub.pReservoir.pRes.arrPoints Select p.dblV)
         Assert.Equal({50.0, 0.0, 300.0}, From p As CCurvePoint In pSub.pReservoir.pRes.arrPoints Select p.dblZ)
+        ' and a run of it writes the same model deck
+        pOld.WriteModelFile(strFile & ".before")
+        f.pProj.WriteModelFile(strFile & ".after")
+        Assert.Equal(File.ReadAllText(strFile & ".before"), File.ReadAllText(strFile & ".after"))
     End Sub
 
     <Fact>
