@@ -39,6 +39,71 @@ Public Class FormMain
         Me.Text = "LorroLin - " & pProj.strProjectName
     End Sub
 
+    Friend OpenDlg As New OpenFileDialog With {.Filter = "LorroLin Project (*.vin)|*.vin|All Files (*.*)|*.*"}
+    Friend SaveDlg As New SaveFileDialog With {.Filter = "LorroLin Project (*.vin)|*.vin", .DefaultExt = "vin"}
+
+    ''' <summary>
+    ''' Asks to save unsaved changes first. False when the user cancels, here or in Save As.
+    ''' </summary>
+    Private Function SaveChanges() As Boolean
+        If Not pProj.blnIsDirty Then Return True
+        Select Case MsgBox("Do you want to save the changes to " & pProj.strInput & "?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "LorroLin")
+            Case MsgBoxResult.Yes
+                Return SaveProject(False)
+            Case MsgBoxResult.No
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Save As, and Save of a project that has no file yet, ask for the file name.
+    ''' </summary>
+    Private Function SaveProject(ByVal blnAsk As Boolean) As Boolean
+        If blnAsk Or pProj.strProjectPath.Length = 0 Then
+            SaveDlg.FileName = pProj.strInput
+            If SaveDlg.ShowDialog() <> DialogResult.OK Then Return False
+            pProj.strInput = SaveDlg.FileName
+        End If
+        pProj.SaveProject(pProj.strInput)
+        Return True
+    End Function
+
+    Private Sub mnuNew_Click(sender As Object, e As EventArgs) Handles mnuNew.Click
+        If SaveChanges() Then NewProject()
+    End Sub
+
+    ''' <summary>
+    ''' The file is read into a new project, so one that is not a project leaves the open one as it is.
+    ''' </summary>
+    Private Sub mnuOpen_Click(sender As Object, e As EventArgs) Handles mnuOpen.Click
+        Dim pNew As New CProject
+        If Not SaveChanges() OrElse OpenDlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If Not pNew.OpenProject(OpenDlg.FileName) Then
+            MsgBox(OpenDlg.FileName & " is not a LorroLin project.", MsgBoxStyle.Exclamation, "Open Project")
+            Exit Sub
+        End If
+        pProj = pNew
+        pProj.ReloadIniFile()
+        UpdateList()
+    End Sub
+
+    Private Sub mnuSave_Click(sender As Object, e As EventArgs) Handles mnuSave.Click
+        SaveProject(False)
+    End Sub
+
+    Private Sub mnuSaveAs_Click(sender As Object, e As EventArgs) Handles mnuSaveAs.Click
+        SaveProject(True)
+    End Sub
+
+    Private Sub mnuExit_Click(sender As Object, e As EventArgs) Handles mnuExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub FormMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = Not SaveChanges()
+    End Sub
+
     Private Sub FormMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' First start: the ini has no working directory yet.
         If pProj.GetWorkDirectory.Length = 0 Then
@@ -53,6 +118,8 @@ Public Class FormMain
         If f.blnOk Then
             pProj = f.pProj
         End If
+        ' A Renumber changes the listed operations even when the dialog is then cancelled.
+        If f.pProj.blnIsDirty Then pProj.blnIsDirty = True
         ' Renumber acts on the listed operations at once, so the list is redrawn either way.
         UpdateList()
     End Sub
@@ -148,6 +215,76 @@ Public Class FormMain
         pProj.blnIsDirty = True
         UpdateList()
         lstOps.SelectedIndex = intPlace + intStep
+    End Sub
+
+    ''' <summary>
+    ''' Writes GalreRix.dat from the project into the work directory and runs it, unless an
+    ''' operation has a fatal error.
+    ''' </summary>
+    Private Sub mnuRunModel_Click(sender As Object, e As EventArgs) Handles mnuRunModel.Click
+        pProj.WriteModelFile(pProj.GetWorkDirectory & "\GalreRix.dat")
+        If pProj.pErrors.GetMaxError = CError.ERROR_TYPE.FATAL Then
+            ShowErrors(pProj.pErrors)
+        Else
+            RunModelFile()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Runs the engine on the GalreRix.dat in the work directory, writes the report from its tapes
+    ''' (blnRun22 for a GalreRix 2.2 deck run as it is) and shows the run's errors and warnings. The
+    ''' intermediate files are removed afterwards unless the ini's debug setting is on.
+    ''' </summary>
+    Public Sub RunModelFile(Optional ByVal blnRun22 As Boolean = False)
+        Dim strWork As String = pProj.GetWorkDirectory
+        Dim strFile As String = pProj.strOutput
+        Dim pOut As COutputFile
+        Dim pInfo As ProcessStartInfo
+        Dim i As Integer
+
+        If strFile.Length = 0 Or (pProj.strPathType = "Relative" And pProj.strProjectPath.Length = 0) Then
+            MsgBox("Save the project and name its output file in Project Info before running the model.", MsgBoxStyle.OkOnly, "Run Model")
+            Exit Sub
+        End If
+        If pProj.strPathType = "Relative" Then strFile = pProj.strProjectPath & "\" & strFile
+        For i = 4 To 7
+            File.Delete(strWork & "\TAPE0" & i)
+        Next
+        Try
+            pInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GalreRix.exe"))
+            pInfo.WorkingDirectory = strWork
+            pInfo.UseShellExecute = False
+            Process.Start(pInfo).WaitForExit()
+        Catch ex As Exception
+            MsgBox("Unable to run GalreRix.exe: " & ex.Message, MsgBoxStyle.Critical, "Error")
+            Exit Sub
+        End Try
+        For Each pSub As COpsSubarea In pProj.arrData
+            pSub.pResults = Nothing
+            pSub.pResults2 = Nothing
+            If pSub.pReservoir IsNot Nothing Then pSub.pReservoir.pResults = Nothing
+        Next
+        pOut = New COutputFile(pProj)
+        pOut.CreateOutput(strFile, pProj, blnRun22)
+        If pOut.pErrors.GetErrorCount > 0 Then ShowErrors(pOut.pErrors)
+        If Not pProj.IsDebugOn Then
+            For i = 4 To 7
+                File.Delete(strWork & "\TAPE0" & i)
+            Next
+            File.Delete(strWork & "\GalreRix.dat")
+        End If
+    End Sub
+
+    Public Sub ShowErrors(ByVal pErrors As CErrorList)
+        Dim f As New FormErrors
+        f.SetErrors(pErrors, pProj)
+        f.ShowDialog()
+    End Sub
+
+    Private Sub mnuViewHydros_Click(sender As Object, e As EventArgs) Handles mnuViewHydros.Click
+        Dim f As New FormViewHydros
+        f.SetupForm(pProj)
+        f.ShowDialog()
     End Sub
 
     Private Sub mnuOptions_Click(sender As Object, e As EventArgs) Handles mnuOptions.Click
