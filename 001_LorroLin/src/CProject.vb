@@ -237,6 +237,7 @@ Public Class CProject
     ''' <summary>
     ''' Puts one hydrograph line into the operation numbered lngJct: HYDRO into its results by bank
     ''' (and its reservoir's results), RESERVOIR, ADJUST and FATTENED into its reservoir's results.
+    ''' The curves are named by id and bank, as View Hydrographs lists and exports them.
     ''' </summary>
     Public Sub AddHydrogrpah(ByVal lngJct As Long, ByVal strLabel As String, ByVal strLine As String, ByVal strBank As String)
         Dim pSub As COpsSubarea
@@ -246,14 +247,21 @@ Public Class CProject
                     If pSub.intOps = 3 And strBank = pSub.strJct Then
                         If pSub.pResults2 Is Nothing Then pSub.pResults2 = New CResults
                         pSub.pResults2.AddHydrograph(strLabel, strLine)
+                        pSub.pResults2.pHydro.strName = pSub.intId & strBank
+                        pSub.pResults2.pHydro.SetLocId(pSub.intId, strBank, intJobNum)
+                        pSub.pResults2.pHydro.intArea = pSub.pResults2.intTotArea
                     Else
                         If pSub.pResults Is Nothing Then pSub.pResults = New CResults
                         pSub.pResults.AddHydrograph(strLabel, strLine)
+                        pSub.pResults.pHydro.strName = pSub.intId & pSub.strHydroBank
+                        pSub.pResults.pHydro.SetLocId(pSub.intId, pSub.strHydroBank, intJobNum)
+                        pSub.pResults.pHydro.intArea = pSub.pResults.intTotArea
                     End If
                 End If
                 If pSub.pReservoir IsNot Nothing And (strLabel = "HYDRO" Or strLabel = "RESERVOIR" Or strLabel = "ADJUST" Or strLabel = "FATTENED") Then
                     If pSub.pReservoir.pResults Is Nothing Then pSub.pReservoir.pResults = New CResResults
                     pSub.pReservoir.pResults.AddHydrograph(strLabel, strLine)
+                    pSub.pReservoir.pResults.pRes.strName = pSub.intId & pSub.strHydroBank
                 End If
                 Exit For
             End If

@@ -29,7 +29,7 @@ Public Class LorroLinTests
     End Sub
 
     ''' <summary>Runs act on the next shown form of type T (the caller's ShowDialog keeps the message loop going).</summary>
-    Private Shared Sub OnShown(Of T As Form)(act As Action(Of T))
+    Friend Shared Sub OnShown(Of T As Form)(act As Action(Of T))
         Dim tmr As New Timer With {.Interval = 30}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
@@ -49,7 +49,7 @@ Public Class LorroLinTests
     End Sub
 
     ''' <summary>Presses strButton on the next message box, input box or file dialog that has one.</summary>
-    Private Shared Sub Answer(strButton As String, Optional strText As String = Nothing)
+    Friend Shared Sub Answer(strButton As String, Optional strText As String = Nothing)
         Dim tmr As New Timer With {.Interval = 30}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
