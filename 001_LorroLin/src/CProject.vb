@@ -114,6 +114,121 @@ Public Class CProject
         End If
     End Sub
 
+    ''' <summary>
+    ''' Fills this new project from a GalreRix 2.2 deck: the job from the 005 cards, one operation
+    ''' per 006 location in deck order (a diversion's lateral card and a reservoir's 116 card give
+    ''' its lateral routing), a reservoir from the 111-114 cards after its location, an import's
+    ''' area from its 007 card. The storm zones met become RAIN1-4 of the LEGACY curve set, the
+    ''' first subarea's storm the project storm. The decode errors go into pErrors.
+    ''' </summary>
+    Public Sub ImportGalreRix22(ByVal strFile As String)
+        Dim strLine As String = ""
+        Dim pHead As New CVCRat2Header
+        Dim pLoc As CVCRat2Location
+        Dim pHydro As CVCRat2HydroHeader
+        Dim pResv As CVCRat2Reservoir = Nothing
+        Dim arrHydros As New CVCRat2Array
+        Dim arrResv As New CVCRat2Array
+        Dim arrZones As New ArrayList
+        Dim pSub As COpsSubarea = Nothing
+        Dim pRout As COpsRouting
+        Dim i As Integer
+
+        Try
+            Using sr As New StreamReader(strFile)
+                strLine = sr.ReadLine
+                Do Until strLine Is Nothing
+                    Select Case Left(strLine, 3)
+                        Case "005"
+                            pHead.Decode(strLine)
+                            intJobNum = pHead.intJob
+                            pErrors.RetrieveErrorsFrom(pHead.pErrors)
+                        Case "006", "116"
+                            pLoc = New CVCRat2Location
+                            pLoc.SetJZone(GetJZone)
+                            pLoc.Decode(strLine)
+                            pErrors.RetrieveErrorsFrom(pLoc.pErrors)
+                            If pErrors.GetMaxError = CError.ERROR_TYPE.FATAL Then Exit Do
+                            pRout = Nothing
+                            If pLoc.intRout > 0 Or pLoc.intLen > 0 Then
+                                ' The inverse of COpsRouting.CreateCard: a forced 40' road writes 1 in the width field, depth 13 a blank.
+                                pRout = New COpsRouting With {.intType = pLoc.intRout, .intLength = pLoc.intLen, .dblSlope = pLoc.dblSlope, .dblSideProj = pLoc.dblProj,
+                                    .dblDiameter = pLoc.dblWidth, .intWidth = pLoc.dblWidth, .blnForceStreet = pLoc.intRout = 3 And pLoc.dblWidth > 0,
+                                    .dblBottomN = pLoc.dblNBot, .dblSideN = pLoc.dblNSides, .intMaxDepth = If(pLoc.intMaxDepth = 0, 13, pLoc.intMaxDepth), .intMaxVel = pLoc.intMaxVel}
+                            End If
+                            If strLine.StartsWith("116") Or (pSub IsNot Nothing AndAlso pSub.intOps = 3 AndAlso pSub.intId = pLoc.intSubarea AndAlso pSub.strJct = pLoc.strBank) Then
+                                pSub.AddRouting(pRout, True)
+                                pSub.blnClearLateral = pLoc.strClear.Length > 0
+                            Else
+                                ' The kind, as COpsSubarea.CreateCard writes it: A in the import column, a second
+                                ' bank for a confluence (with a split type for a diversion), soil 010 for a place holder.
+                                pSub = New COpsSubarea(intStorm) With {.intId = pLoc.intSubarea, .strHydroBank = pLoc.strBank, .strJct = pLoc.strBank2,
+                                    .strSoil = pLoc.strSoil, .intImp = pLoc.intImp, .intArea = pLoc.intArea, .intTC = pLoc.intTC, .pRouting = pRout,
+                                    .intSplit = pLoc.intPeak, .intSplitType = Val(pLoc.strPeak), .strClear = pLoc.strClear,
+                                    .blnHydroPrint = pLoc.strHydroPrint = "1", .blnConfPrint = pLoc.strConfPrint = "1"}
+                                If pLoc.strHydroImport = "A" Or pLoc.strHydroImport = "Y" Then
+                                    pSub.intOps = 4
+                                ElseIf pSub.strJct.Length > 0 Then
+                                    pSub.intOps = If(pSub.intSplitType > 0, 3, 2)
+                                ElseIf pSub.strSoil = "010" Then
+                                    pSub.intOps = 1
+                                Else
+                                    If pLoc.intStorm > 0 And arrZones.Count = 0 Then intStorm = pLoc.intStorm
+                                    If pLoc.intStorm > 0 Then pSub.intFreq = pLoc.intStorm
+                                    If Not arrZones.Contains(pLoc.strZone) Then arrZones.Add(pLoc.strZone)
+                                    pSub.strMass = "RAIN" & (arrZones.IndexOf(pLoc.strZone) + 1)
+                                End If
+                                arrData.Add(pSub)
+                            End If
+                        Case "111", "112", "113", "114"
+                            If strLine.StartsWith("111") Then
+                                pResv = New CVCRat2Reservoir With {.intSubarea = pSub.intId}
+                                arrResv.AddData(pResv)
+                            End If
+                            pResv.Decode(strLine)
+                        Case "007"
+                            pHydro = New CVCRat2HydroHeader
+                            pHydro.Decode(strLine)
+                            arrHydros.AddData(pHydro)
+                            pErrors.RetrieveErrorsFrom(pHydro.pErrors)
+                    End Select
+                    strLine = sr.ReadLine
+                Loop
+            End Using
+        Catch ex As Exception
+            ' The reservoir records throw on bad text, and a 111 card needs a location before it.
+            pErrors.AddError(CError.ERROR_TYPE.FATAL, 362, "IMPORT " & Left(strLine, 3), Mid(strLine, 10, 6).Trim, "Unknown Import Error: " & ex.Message)
+        End Try
+
+        For Each pSub In arrData
+            pSub.intProjStorm = intStorm
+            pResv = arrResv.FindData(pSub.intId)
+            If pResv IsNot Nothing Then
+                pSub.pReservoir = New COpsReservoir With {.intId = pSub.intId, .strHydroBank = pSub.strHydroBank, .dblSpillway = pResv.dblSpillway,
+                    .dblAdjust = pResv.dblReduction, .blnReservoir = pResv.arrStage.Count > 0}
+                If pResv.intArea > 0 Then pSub.pReservoir.intAcres = pResv.intArea
+                If pResv.dblFatten > 0 Then pSub.pReservoir.intFatten = 2
+                pSub.pReservoir.dblRunoff = pResv.dblFatten
+                For i = 0 To pResv.arrStage.Count - 1
+                    pSub.pReservoir.pRes.AddUpdateRes(pResv.arrStage(i), pResv.arrStorage(i), pResv.arrFlow(i))
+                Next
+            End If
+            pHydro = arrHydros.FindData(pSub.intId)
+            If pSub.intOps = 4 And pHydro IsNot Nothing Then
+                ' Named as Hydrographs > Import names the 007 hydrographs of a deck.
+                pSub.strHydro = pHydro.intSubarea & pHydro.strBank
+                pSub.intArea = pHydro.intArea
+            End If
+        Next
+        arrZones.AddRange({"", "", "", ""})
+        strUseCurveSet = "LEGACY"
+        strRain1 = arrZones(0)
+        strRain2 = arrZones(1)
+        strRain3 = arrZones(2)
+        strRain4 = arrZones(3)
+        blnIsDirty = True
+    End Sub
+
     Public Function GetWorkDirectory() As String
         Return pIni.strWorkDir
     End Function

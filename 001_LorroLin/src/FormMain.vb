@@ -162,6 +162,25 @@ Public Class FormMain
         pProj.ReloadIniFile()
     End Sub
 
+    ''' <summary>
+    ''' A new project from a GalreRix 2.2 deck; a FATAL decode error keeps the open project.
+    ''' </summary>
+    Private Sub mnuImport22_Click(sender As Object, e As EventArgs) Handles mnuImport22.Click
+        Dim dlg As New OpenFileDialog With {.Filter = "GalreRix 2.2 Model (*.dat;*.in)|*.dat;*.in|All Files (*.*)|*.*", .Title = "Import GalreRix 2.2 Model"}
+        Dim pOld As CProject = pProj
+        Dim f As New FormErrors
+
+        If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
+        NewProject()
+        pProj.ImportGalreRix22(dlg.FileName)
+        If pProj.pErrors.GetErrorCount > 0 Then
+            f.SetErrors(pProj.pErrors, pProj)
+            f.ShowDialog()
+        End If
+        If pProj.pErrors.GetMaxError = CError.ERROR_TYPE.FATAL Then pProj = pOld
+        UpdateList()
+    End Sub
+
     Private Sub mnuContents_Click(sender As Object, e As EventArgs) Handles mnuContents.Click
         Help.ShowHelp(Me, Path.GetDirectoryName(Application.ExecutablePath) & "\LorroLinHelp.chm")
     End Sub
