@@ -118,8 +118,9 @@ Public Class CProject
     ''' Fills this new project from a GalreRix 2.2 deck: the job from the 005 cards, one operation
     ''' per 006 location in deck order (a diversion's lateral card and a reservoir's 116 card give
     ''' its lateral routing), a reservoir from the 111-114 cards after its location, an import's
-    ''' area from its 007 card. The storm zones met become RAIN1-4 of the LEGACY curve set, the
-    ''' first subarea's storm the project storm. The decode errors go into pErrors.
+    ''' area from its 007 card. A subarea's zone picks its rain zone of the LEGACY curve set, the
+    ''' first storm met is the project storm. The decode errors go into pErrors; a FATAL one in a
+    ''' 006 card stops the reading.
     ''' </summary>
     Public Sub ImportGalreRix22(ByVal strFile As String)
         Dim strLine As String = ""
@@ -129,7 +130,8 @@ Public Class CProject
         Dim pResv As CVCRat2Reservoir = Nothing
         Dim arrHydros As New CVCRat2Array
         Dim arrResv As New CVCRat2Array
-        Dim arrZones As New ArrayList
+        Dim arrZones() As String = {GetJZone, "K", "L"}    'rain zones 1-3 of the LEGACY curve set
+        Dim blnStorm As Boolean
         Dim pSub As COpsSubarea = Nothing
         Dim pRout As COpsRouting
         Dim i As Integer
@@ -173,10 +175,12 @@ Public Class CProject
                                 ElseIf pSub.strSoil = "010" Then
                                     pSub.intOps = 1
                                 Else
-                                    If pLoc.intStorm > 0 And arrZones.Count = 0 Then intStorm = pLoc.intStorm
-                                    If pLoc.intStorm > 0 Then pSub.intFreq = pLoc.intStorm
-                                    If Not arrZones.Contains(pLoc.strZone) Then arrZones.Add(pLoc.strZone)
-                                    pSub.strMass = "RAIN" & (arrZones.IndexOf(pLoc.strZone) + 1)
+                                    If pLoc.intStorm > 0 Then
+                                        If Not blnStorm Then intStorm = pLoc.intStorm
+                                        pSub.intFreq = pLoc.intStorm
+                                        blnStorm = True
+                                    End If
+                                    If Array.IndexOf(arrZones, pLoc.strZone) >= 0 Then pSub.strMass = "RAIN" & (Array.IndexOf(arrZones, pLoc.strZone) + 1)
                                 End If
                                 arrData.Add(pSub)
                             End If
@@ -220,12 +224,10 @@ Public Class CProject
                 pSub.intArea = pHydro.intArea
             End If
         Next
-        arrZones.AddRange({"", "", "", ""})
         strUseCurveSet = "LEGACY"
         strRain1 = arrZones(0)
         strRain2 = arrZones(1)
         strRain3 = arrZones(2)
-        strRain4 = arrZones(3)
         blnIsDirty = True
     End Sub
 

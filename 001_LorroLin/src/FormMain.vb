@@ -238,17 +238,24 @@ Public Class FormMain
     Private Sub mnuImport22_Click(sender As Object, e As EventArgs) Handles mnuImport22.Click
         Dim dlg As New OpenFileDialog With {.Filter = "GalreRix 2.2 Model (*.dat;*.in)|*.dat;*.in|All Files (*.*)|*.*", .Title = "Import GalreRix 2.2 Model"}
         Dim pOld As CProject = pProj
-        Dim f As New FormErrors
 
         If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
         NewProject()
         pProj.ImportGalreRix22(dlg.FileName)
-        If pProj.pErrors.GetErrorCount > 0 Then
-            f.SetErrors(pProj.pErrors, pProj)
-            f.ShowDialog()
-        End If
+        If pProj.pErrors.GetErrorCount > 0 Then ShowErrors(pProj.pErrors)
         If pProj.pErrors.GetMaxError = CError.ERROR_TYPE.FATAL Then pProj = pOld
         UpdateList()
+    End Sub
+
+    ''' <summary>
+    ''' Runs a GalreRix 2.2 deck as it is: no import and no error checking, the report says so.
+    ''' </summary>
+    Private Sub mnuRun22_Click(sender As Object, e As EventArgs) Handles mnuRun22.Click
+        Dim dlg As New OpenFileDialog With {.Filter = "GalreRix 2.2 Model (*.dat;*.in)|*.dat;*.in|All Files (*.*)|*.*", .Title = "Run GalreRix 2.2 Model File"}
+
+        If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
+        File.Copy(dlg.FileName, pProj.GetWorkDirectory & "\GalreRix.dat", True)
+        RunModelFile(True)
     End Sub
 
     Private Sub mnuContents_Click(sender As Object, e As EventArgs) Handles mnuContents.Click

@@ -52,15 +52,10 @@ Public Class Import22Tests
         Return f
     End Function
 
-    ''' <summary>The cards the program writes for each operation, joined as in the deck.</summary>
-    Private Shared Function Cards(pProj As CProject) As String
-        Dim strOut As String = ""
-        pProj.UpdateAssignedMassCurves()
-        For i As Integer = 0 To pProj.arrData.Count - 1
-            Dim pSub As COpsSubarea = pProj.arrData(i)
-            strOut = strOut & pSub.CreateHeader(pProj.intJobNum) & vbCrLf & pSub.CreateCard(pProj.intJobNum, If(i = 0, "F", If(i = pProj.arrData.Count - 1, "L", "")), pProj.pRainCurves, False)
-        Next
-        Return strOut
+    ''' <summary>The operation cards (005, 006, 110-116) of the GalreRix.dat Run Model writes for pProj.</summary>
+    Private Function Cards(pProj As CProject) As IEnumerable(Of String)
+        pProj.WriteModelFile(strWork & "/GalreRix.dat")
+        Return From l In File.ReadAllLines(strWork & "/GalreRix.dat") Where l.StartsWith("005") Or l.StartsWith("006") Or l.StartsWith("11")
     End Function
 
     <Fact>
@@ -68,32 +63,30 @@ Public Class Import22Tests
         Dim f As New FormMain
         Dim pProj As CProject = f.pProj
         Dim pRes As New COpsReservoir With {.intId = 105, .strHydroBank = "A", .blnReservoir = True, .dblSpillway = 104.5, .dblAdjust = 0.9, .intFatten = 2, .dblRunoff = 2, .intAcres = 120}
-        Dim pHydro As New CHydrograph With {.intArea = 250}
         For Each arrP() As Double In {New Double() {100, 0, 0}, New Double() {105, 2.5, 50}, New Double() {110, 6.125, 300}}
             pRes.pRes.AddUpdateRes(arrP(0), arrP(1), arrP(2))
         Next
-        pHydro.AddIntPoint(0, 0) : pHydro.AddIntPoint(300, 80) : pHydro.AddIntPoint(900, 0)
-        pHydro.SetLocId(106, "A", 12)
+        File.WriteAllText(strWork & "/in.hyd", "PROGRAM GALRERIX2.5HYDRO" & vbCrLf & "IMPORTHYDRO GalreRix3 IN1" & vbCrLf & "TIME   1      0    300    900" & vbCrLf & "FLOW   1   0.00  80.00   0.00" & vbCrLf)
         With pProj
-            .intJobNum = 12 : .intStorm = 50 : .strRain1 = "K16" : .strRain2 = "J16"
-            .arrData.Add(New COpsSubarea(50) With {.intId = 101, .strHydroBank = "A", .strSoil = "056", .intImp = 20, .intArea = 60, .intTC = 12, .strMass = "RAIN1",
+            .intJobNum = 12 : .intStorm = 50 : .strRain1 = "J16" : .strRain2 = "K16" : .strProjectPath = strWork : .strImpHydroFile = "in.hyd"
+            .arrData.Add(New COpsSubarea(50) With {.intId = 101, .strHydroBank = "A", .strSoil = "056", .intImp = 20, .intArea = 60, .intTC = 12, .strMass = "RAIN2",
                          .pRouting = New COpsRouting With {.intType = 6, .intLength = 1500, .dblSlope = 0.02, .dblSideProj = 2.5, .intWidth = 12, .dblBottomN = 0.02, .dblSideN = 0.03, .intMaxDepth = 13, .intMaxVel = 8}})
             .arrData.Add(New COpsSubarea(50) With {.intId = 102, .strHydroBank = "A", .intOps = 1})
             .arrData.Add(New COpsSubarea(50) With {.intId = 103, .strHydroBank = "A", .strJct = "B", .intOps = 2, .blnConfPrint = True})
             .arrData.Add(New COpsSubarea(50) With {.intId = 104, .strHydroBank = "A", .strJct = "C", .intOps = 3, .intSplitType = 2, .intSplit = 40, .blnClearLateral = True,
                          .pRouting2 = New COpsRouting With {.intType = 4, .intLength = 800, .dblSlope = 0.01, .dblDiameter = -1}})
-            .arrData.Add(New COpsSubarea(50) With {.intId = 105, .strHydroBank = "A", .strSoil = "032", .intImp = 5, .intArea = 40, .intTC = 9, .strMass = "RAIN2", .pReservoir = pRes,
+            .arrData.Add(New COpsSubarea(50) With {.intId = 105, .strHydroBank = "A", .strSoil = "032", .intImp = 5, .intArea = 40, .intTC = 9, .strMass = "RAIN1", .pReservoir = pRes,
                          .pRouting2 = New COpsRouting With {.intType = 3, .intLength = 500, .dblSlope = 0.05, .blnForceStreet = True}})
-            .arrData.Add(New COpsSubarea(50) With {.intId = 106, .strHydroBank = "A", .intOps = 4, .strHydro = "IN1", .strClear = "A"})
+            .arrData.Add(New COpsSubarea(50) With {.intId = 106, .strHydroBank = "A", .intOps = 4, .strHydro = "IN1", .intArea = 250, .strClear = "A"})
         End With
-        Dim strDeck As String = Cards(pProj) & pHydro.CreatOutput(CHydrograph.OutputType.GalreRix2Card)
-        Choose(f, f.mnuImport22, strDeck)
+        Dim arrCards() As String = Cards(pProj).ToArray
+        Choose(f, f.mnuImport22, File.ReadAllText(strWork & "/GalreRix.dat"))
         Assert.NotSame(pProj, f.pProj)
         Assert.Equal(6, f.lstOps.Items.Count)
         Assert.Equal({0S, 1S, 2S, 3S, 0S, 4S}, From o As COpsSubarea In f.pProj.arrData Select o.intOps)
-        Assert.Equal({"RAIN1", "K", "J"}, {CType(f.pProj.arrData(0), COpsSubarea).strMass, f.pProj.strRain1, f.pProj.strRain2})
+        Assert.Equal({"RAIN2", "J", "K"}, {CType(f.pProj.arrData(0), COpsSubarea).strMass, f.pProj.strRain1, f.pProj.strRain2})
         Assert.Equal({"106A", "250"}, {CType(f.pProj.arrData(5), COpsSubarea).strHydro, CType(f.pProj.arrData(5), COpsSubarea).intArea.ToString})
-        Assert.Equal(Cards(pProj), Cards(f.pProj))
+        Assert.Equal(arrCards, Cards(f.pProj))
     End Sub
 
     <Fact>
@@ -119,5 +112,18 @@ Public Class Import22Tests
         Assert.Same(pProj, f.pProj)
         Assert.Equal(0, f.lstOps.Items.Count)
         Assert.Contains(arrShown, Function(s) s.StartsWith("Fatal") And s.Contains("Err357"))
+    End Sub
+
+    <Fact>
+    Public Sub RunDeckAsItIsWritesTheReportWithTheCaution()
+        Dim f As New FormMain
+        With f.pProj
+            .strProjectPath = strWork : .strOutput = "run22.out" : .strRain1 = "J16"
+            .arrData.Add(New COpsSubarea(100) With {.intId = 7, .strHydroBank = "A", .strSoil = "056", .intImp = 20, .intArea = 60, .intTC = 12, .strMass = "RAIN1"})
+        End With
+        Cards(f.pProj)
+        Choose(f, f.mnuRun22, File.ReadAllText(strWork & "/GalreRix.dat"))
+        Assert.Contains("Caution:  Running a GalreRix 2.2 model", File.ReadAllText(strWork & "/run22.out"))
+        Assert.Contains(arrShown, Function(s) s.StartsWith("Caution") And s.Contains("GalreRix 2.2"))
     End Sub
 End Class
