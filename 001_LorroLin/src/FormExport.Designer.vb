@@ -120,7 +120,6 @@ Partial Class FormExport
         Me.HelpProv.SetHelpKeyword(Me.cmbHydros, "LorroLin/Program/Exporting.htm#SelectHydros")
         Me.HelpProv.SetHelpNavigator(Me.cmbHydros, System.Windows.Forms.HelpNavigator.Topic)
         Me.HelpProv.SetHelpString(Me.cmbHydros, "")
-        Me.cmbHydros.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbHydros.Location = New System.Drawing.Point(136, 16)
         Me.cmbHydros.Name = "cmbHydros"
         Me.HelpProv.SetShowHelp(Me.cmbHydros, True)

@@ -242,10 +242,6 @@ Public Class FormMain
         Dim pInfo As ProcessStartInfo
         Dim i As Integer
 
-        If strFile.Length = 0 Or (pProj.strPathType = "Relative" And pProj.strProjectPath.Length = 0) Then
-            MsgBox("Save the project and name its output file in Project Info before running the model.", MsgBoxStyle.OkOnly, "Run Model")
-            Exit Sub
-        End If
         If pProj.strPathType = "Relative" Then strFile = pProj.strProjectPath & "\" & strFile
         For i = 4 To 7
             File.Delete(strWork & "\TAPE0" & i)

@@ -99,7 +99,6 @@ Partial Class FormViewHydros
         Me.HelpProv.SetHelpKeyword(Me.cmbHydro, "LorroLin/Program/ViewHydros.htm#ViewHydrograph")
         Me.HelpProv.SetHelpNavigator(Me.cmbHydro, System.Windows.Forms.HelpNavigator.Topic)
         Me.HelpProv.SetHelpString(Me.cmbHydro, "")
-        Me.cmbHydro.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbHydro.Location = New System.Drawing.Point(344, 0)
         Me.cmbHydro.Name = "cmbHydro"
         Me.HelpProv.SetShowHelp(Me.cmbHydro, True)

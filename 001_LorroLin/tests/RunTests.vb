@@ -1,6 +1,3 @@
-' The tests of every class write the ini and Rainzones.evp beside the test host, so they run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Run Model through the main window: the engine stand-in GalreRix.exe (built beside LorroLin) runs in a
 ''' work directory of the test's own, and the report goes to the project's folder.
@@ -194,14 +191,5 @@ Public Class RunTests
         Assert.Equal(1225, pSub.pReservoir.pResults.intTotQTime)
         Assert.Equal(2.6, CType(pSub.pReservoir.pResults.pRes.arrPoints(4), CIntPoint).dblU)
         Assert.Equal(5, pSub.pResults.pHydro.arrPoints.Count)
-    End Sub
-
-    <Fact>
-    Public Sub RunModelAsksForTheOutputFileFirst()
-        Dim f As FormMain = NewProject({NewSub(1, 0, "A")})
-        f.pProj.strOutput = ""
-        LorroLinTests.Answer("OK")
-        f.mnuRunModel.PerformClick()
-        Assert.False(File.Exists(strWork & "/TAPE05"))
     End Sub
 End Class
