@@ -1,26 +1,21 @@
 ''' <summary>
 ''' File > Import GalreRix 2.2 Model and Run > Run GalreRix 2.2 Model File, through the main window's
 ''' menus; the file dialog and FormErrors are answered from a timer. The ini and Rainzones.evp go
-''' beside the test host, as in LorroLinTests.
+''' beside the test host by LorroLinTests.
 ''' </summary>
 Public Class Import22Tests
     Implements IDisposable
 
-    Private ReadOnly strApp As String = Application.StartupPath
-    Private ReadOnly strHere As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-    Private ReadOnly strWork As String = Path.Combine(Path.GetTempPath(), "lorrolin" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly pBase As New LorroLinTests
+    Private ReadOnly strWork As String = pBase.strWork
     Private ReadOnly arrShown As New List(Of String)
 
     Public Sub New()
-        Directory.CreateDirectory(strWork)
-        File.WriteAllText(strApp & "\GalreRix2.64.ini", "[GalreRix2]" & vbCrLf & "sVCRain=" & strHere & "/VCRAIN.DAT" & vbCrLf & "sWorkDir=" & strWork & vbCrLf & "sJZone=J" & vbCrLf & "sEditor=/bin/true" & vbCrLf)
-        File.Copy(strHere & "/Rainzones.evp", strApp & "\Rainzones.evp", True)
+        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=/bin/true" & vbCrLf)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.Delete(strApp & "\GalreRix2.64.ini")
-        File.Delete(strApp & "\Rainzones.evp")
-        Directory.Delete(strWork, True)
+        pBase.Dispose()
     End Sub
 
     ''' <summary>Writes strDeck, chooses it in the menu's file dialog and keeps what FormErrors lists.</summary>

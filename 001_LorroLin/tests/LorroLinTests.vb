@@ -7,8 +7,8 @@ Public Class LorroLinTests
     Implements IDisposable
 
     Private ReadOnly strApp As String = Application.StartupPath
-    Private ReadOnly strHere As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-    Private ReadOnly strWork As String = Path.Combine(Path.GetTempPath(), "lorrolin" & Guid.NewGuid.ToString("N"))
+    Friend ReadOnly strHere As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+    Friend ReadOnly strWork As String = Path.Combine(Path.GetTempPath(), "lorrolin" & Guid.NewGuid.ToString("N"))
     Private Shared exDialog As Exception
 
     Public Sub New()
@@ -24,8 +24,9 @@ Public Class LorroLinTests
         Directory.Delete(strWork, True)
     End Sub
 
-    Private Sub WriteIni(strRain As String)
-        File.WriteAllText(strApp & "\GalreRix2.64.ini", "[GalreRix2]" & vbCrLf & "sVCRain=" & strRain & vbCrLf & "sWorkDir=" & strWork & vbCrLf & "sJZone=J" & vbCrLf)
+    ''' <summary>Writes the ini with the VCRAIN.DAT strRain, the test's work directory and strMore's key lines.</summary>
+    Friend Sub WriteIni(strRain As String, Optional strMore As String = "")
+        File.WriteAllText(strApp & "\GalreRix2.64.ini", "[GalreRix2]" & vbCrLf & "sVCRain=" & strRain & vbCrLf & "sWorkDir=" & strWork & vbCrLf & "sJZone=J" & vbCrLf & strMore)
     End Sub
 
     ''' <summary>Runs act on the next shown form of type T (the caller's ShowDialog keeps the message loop going).</summary>

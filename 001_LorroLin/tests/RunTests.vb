@@ -5,24 +5,19 @@
 Public Class RunTests
     Implements IDisposable
 
-    Private ReadOnly strApp As String = Application.StartupPath
-    Private ReadOnly strHere As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-    Private ReadOnly strWork As String = Path.Combine(Path.GetTempPath(), "lorrorun" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly pBase As New LorroLinTests
+    Private ReadOnly strWork As String = pBase.strWork
 
     Public Sub New()
-        Directory.CreateDirectory(strWork)
-        File.Copy(strHere & "/Rainzones.evp", strApp & "\Rainzones.evp", True)
         WriteIni(True)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.Delete(strApp & "\GalreRix2.64.ini")
-        File.Delete(strApp & "\Rainzones.evp")
-        Directory.Delete(strWork, True)
+        pBase.Dispose()
     End Sub
 
     Private Sub WriteIni(blnDebug As Boolean)
-        File.WriteAllText(strApp & "\GalreRix2.64.ini", "[GalreRix2]" & vbCrLf & "sVCRain=" & strHere & "/VCRAIN.DAT" & vbCrLf & "sWorkDir=" & strWork & vbCrLf & "sEditor=true" & vbCrLf & "bDebug=" & blnDebug & vbCrLf)
+        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=true" & vbCrLf & "bDebug=" & blnDebug & vbCrLf)
     End Sub
 
     ''' <summary>Closes the next FormErrors shown and hands back the errors it lists.</summary>
