@@ -296,6 +296,8 @@ Public Class CHydros
                             ' before the new one starts.
                             If strKey = "IMPORTHYDRO" Then
                                 If nHydro IsNot Nothing Then
+                                    nHydro.FindPeak()
+                                    nHydro.CalculateVolume()
                                     Me.AddHydro(nHydro)
                                 End If
                                 lngNumCol = objFileIO.GetWord(strIn, strBank, CShort(lngNumCol), " ")
@@ -351,6 +353,8 @@ Public Class CHydros
                     Loop
                     ' The last hydrograph has no following IMPORTHYDRO line, so it is stored here.
                     If nHydro IsNot Nothing Then
+                        nHydro.FindPeak()
+                        nHydro.CalculateVolume()
                         Call Me.AddHydro(nHydro)
                     End If
                 Else
@@ -467,6 +471,8 @@ Public Class CHydros
                     Next intLineIndex
             End Select
             If Not nHydro Is Nothing Then
+                nHydro.FindPeak()
+                nHydro.CalculateVolume()
                 Me.AddHydro(nHydro)
             End If
         End If

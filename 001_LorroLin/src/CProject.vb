@@ -118,13 +118,15 @@ Public Class CProject
     ''' Fills this new project from a GalreRix 2.2 deck: the job from the 005 cards, one operation
     ''' per 006 location in deck order (a diversion's lateral card and a reservoir's 116 card give
     ''' its lateral routing), a reservoir from the 111-114 cards after its location, an import's
-    ''' area from its 007 card. A subarea's zone picks its rain zone of the LEGACY curve set, the
-    ''' first storm met is the project storm. The decode errors go into pErrors; a FATAL one in a
+    ''' area from its 007 card, an operation's description from the first 005 card of its number.
+    ''' A subarea's zone picks its rain zone of the LEGACY curve set, the first storm met is the
+    ''' project storm. The decode errors go into pErrors; a FATAL one in a
     ''' 006 card stops the reading.
     ''' </summary>
     Public Sub ImportGalreRix22(ByVal strFile As String)
         Dim strLine As String = ""
-        Dim pHead As New CVCRat2Header
+        Dim pHead As CVCRat2Header
+        Dim arrHeads As New CVCRat2Array
         Dim pLoc As CVCRat2Location
         Dim pHydro As CVCRat2HydroHeader
         Dim pResv As CVCRat2Reservoir = Nothing
@@ -142,7 +144,9 @@ Public Class CProject
                 Do Until strLine Is Nothing
                     Select Case Left(strLine, 3)
                         Case "005"
+                            pHead = New CVCRat2Header
                             pHead.Decode(strLine)
+                            arrHeads.AddData(pHead)
                             intJobNum = pHead.intJob
                             pErrors.RetrieveErrorsFrom(pHead.pErrors)
                         Case "006", "116"
@@ -217,6 +221,8 @@ Public Class CProject
                     pSub.pReservoir.pRes.AddUpdateRes(pResv.arrStage(i), pResv.arrStorage(i), pResv.arrFlow(i))
                 Next
             End If
+            pHead = arrHeads.FindData(pSub.intId)
+            If pHead IsNot Nothing Then pSub.strDesc = pHead.strDesc
             pHydro = arrHydros.FindData(pSub.intId)
             If pSub.intOps = 4 And pHydro IsNot Nothing Then
                 ' Named as Hydrographs > Import names the 007 hydrographs of a deck.

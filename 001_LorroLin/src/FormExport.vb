@@ -93,7 +93,7 @@ Public Class FormExport
 			cmbHydros.Visible = True
 			chkAll.Visible = True
 			
-			If cmbFormat.SelectedIndex = 0 Then
+			If cmbFormat.SelectedIndex >= 0 Then
 				Dim Card As CExportFileType = cmbFormat.SelectedItem
 				If Card.strKey = "CSV" Then
 					chkAll.Enabled = True
@@ -232,6 +232,11 @@ Public Class FormExport
 						Print(1, strInput)
 					End If
 					
+				ElseIf TypeOf pHydroOut Is CReservoirResultsCurve And chkAll.Enabled And chkAll.Checked Then
+					' All Hydrographs, enabled for CSV alone, writes every series in the list under its own name.
+					For Each strType In cmbHydros.Items
+						Print(1, CType(pHydroOut, CReservoirResultsCurve).CreateHydrograph(strType).CreatOutput(CHydrograph.OutputType.CSV))
+					Next
 				ElseIf TypeOf pHydroOut Is CReservoirResultsCurve Then 
 					strType = cmbHydros.SelectedItem
 					pHydro = CType(pHydroOut, CReservoirResultsCurve).CreateHydrograph(strType)

@@ -242,7 +242,7 @@ Public Class FormMain
         Dim pInfo As ProcessStartInfo
         Dim i As Integer
 
-        If pProj.strPathType = "Relative" Then strFile = pProj.strProjectPath & "\" & strFile
+        If pProj.strPathType = "Relative" Then strFile = Path.Combine(pProj.strProjectPath, strFile)
         For i = 4 To 7
             File.Delete(strWork & "\TAPE0" & i)
         Next
@@ -302,7 +302,7 @@ Public Class FormMain
         Dim dlg As New OpenFileDialog With {.Filter = "GalreRix 2.2 Model (*.dat;*.in)|*.dat;*.in|All Files (*.*)|*.*", .Title = "Import GalreRix 2.2 Model"}
         Dim pOld As CProject = pProj
 
-        If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
+        If Not SaveChanges() OrElse dlg.ShowDialog <> DialogResult.OK Then Exit Sub
         NewProject()
         pProj.ImportGalreRix22(dlg.FileName)
         If pProj.pErrors.GetErrorCount > 0 Then ShowErrors(pProj.pErrors)

@@ -518,6 +518,10 @@ Public Class FormProjectInfo
                 Case 3
                     pProj.intStorm = 100
             End Select
+            ' The operations are shared with the open project and run at its storm.
+            For Each pSub As COpsSubarea In pProj.arrData
+                pSub.intProjStorm = pProj.intStorm
+            Next
             pProj.blnOverride = chkOverride.Checked
 
             pProj.strPathType = cmbPathType.Text

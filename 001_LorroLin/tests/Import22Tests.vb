@@ -92,6 +92,7 @@ Public Class Import22Tests
         Dim pSub As COpsSubarea = f.pProj.arrData(1)
         Assert.Equal({0S, 0S, 2S}, From o As COpsSubarea In f.pProj.arrData Select o.intOps)
         Assert.Equal({"J", "K", "RAIN2"}, {f.pProj.strRain1, f.pProj.strRain2, pSub.strMass})
+        Assert.Equal({"Canyon", Nothing}, From o As COpsSubarea In f.pProj.arrData Take 2 Select o.strDesc)
         Assert.Equal({100, 50}, {f.pProj.intStorm, pSub.intFreq})
         Assert.Equal({12L, 800L}, {f.pProj.intJobNum, pSub.pRouting.intLength})
         Assert.Equal({0.0, 2.5}, From p As CCurvePoint In pSub.pReservoir.pRes.arrPoints Select p.dblV)

@@ -351,7 +351,9 @@ Public Class LorroLinTests
         Assert.Equal({"101A", "HYD1", "NEW_1"}, (From h As CHydrograph In pHydros.arrCurves Select h.strName Order By strName).ToArray)
         Assert.Equal({0L, 600L, 700L, 1500L}, From p As CIntPoint In pHydros.GetHydro("NEW_1").arrPoints Select p.intX)
         Assert.Equal(80.0, CType(pHydros.GetHydro("101A").arrPoints(2), CIntPoint).dblY)
-        Assert.StartsWith("Name,101A", File.ReadAllText(strWork & "/out.csv"))
+        Assert.StartsWith("Name,101A" & vbCrLf & "Peak(cfs),80.00", File.ReadAllText(strWork & "/out.csv"))
+        Assert.Equal({80.0, 40.0, 30.0}, From n In {"101A", "HYD1", "NEW_1"} Select pHydros.GetHydro(n).dblPeakQ)
+        Assert.All(pHydros.arrCurves.Cast(Of CHydrograph), Sub(h) Assert.True(h.intOutVolume > 0))
     End Sub
 
     <Fact>

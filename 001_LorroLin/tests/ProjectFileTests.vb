@@ -142,7 +142,7 @@ Public Class ProjectFileTests
                                                       p.cmdCancel.PerformClick()
                                                   End Sub)
         LorroLinTests.Run(f, f.mnuProjectInfo)
-        For Each mnu As ToolStripMenuItem In {f.mnuNew, f.mnuOpen, f.mnuExit}
+        For Each mnu As ToolStripMenuItem In {f.mnuNew, f.mnuOpen, f.mnuImport22, f.mnuExit}
             Dim blnAsked = Prompt("LorroLin", "Cancel")
             LorroLinTests.Run(f, mnu)
             Assert.True(blnAsked(), mnu.Text)

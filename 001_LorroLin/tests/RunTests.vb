@@ -17,7 +17,9 @@ Public Class RunTests
     End Sub
 
     Private Sub WriteIni(blnDebug As Boolean)
-        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=true" & vbCrLf & "bDebug=" & blnDebug & vbCrLf)
+        ' The editor copies the report it is handed into seen/.
+        Directory.CreateDirectory(strWork & "/seen")
+        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=cp -t " & strWork & "/seen" & vbCrLf & "bDebug=" & blnDebug & vbCrLf)
     End Sub
 
     ''' <summary>Closes the next FormErrors shown and hands back the errors it lists.</summary>
@@ -82,12 +84,29 @@ Public Class RunTests
             Assert.Contains(strCard, strDeck)
         Next
         Assert.True(File.Exists(strWork & "/TAPE04") And File.Exists(strWork & "/TAPE06"))
+        Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(strWork & "/seen/canyon.out"), 5000))
         Assert.Equal(1005, arrErr.Single.intErrorNumber)
         Assert.Equal(120, CType(f.pProj.arrData(2), COpsSubarea).pResults.intTotArea)
         Assert.Equal(80, CType(f.pProj.arrData(4), COpsSubarea).pResults.intSubQ)
-        For Each strText As String In {"1A   056   A100   12   20     60", "RESERVOIR OUTFLOW:   PEAK (cfs):", "HYDROGRAPH PRINTOUT AT:    5C", "Combined Peak:       36.", "Err1005", "GalreRix Model Input", "006     1  006A 056020006012J16"}
+        For Each strText As String In {"1A   056   A100   12   20     60", "RESERVOIR OUTFLOW:   PEAK (cfs):", "HYDROGRAPH PRINTOUT AT:    5C", "Combined Peak:      363.", "Err1005", "GalreRix Model Input", "006     1  006A 056020006012J16"}
             Assert.Contains(strText, strReport)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ProjectInfoStormReachesTheOperationsAndTheirFlows()
+        Dim f As FormMain = NewProject({NewSub(1, 0, "A")})
+        Dim pSub As COpsSubarea = f.pProj.arrData(0)
+        f.mnuRunModel.PerformClick()
+        Dim intQ100 As Long = pSub.pResults.intSubQ
+        LorroLinTests.OnShown(Of FormProjectInfo)(Sub(p)
+                                                      p.cmbStorm.SelectedIndex = 0
+                                                      p.cmdOk.PerformClick()
+                                                  End Sub)
+        LorroLinTests.Run(f, f.mnuProjectInfo)
+        f.mnuRunModel.PerformClick()
+        Assert.InRange(pSub.pResults.intSubQ, 1, intQ100 * 0.7)
+        Assert.Contains("1A   056   A10    12", File.ReadAllText(strWork & "/canyon.out"))
     End Sub
 
     <Fact>
@@ -145,11 +164,12 @@ Public Class RunTests
                         If RedAbove(v.PanelGraph) > 0 Then arrSeen.Add(v.lstHydros.Text.Split(vbTab)(0) & If(blnRes, v.cmbHydro.Text, ""))
                     Next
                 Next
-                For Each arrX() As Object In {New Object() {2, 0, "5c.hyd"}, New Object() {2, 1, "5c.in"}, New Object() {4, 2, "res.csv"}}
+                For Each arrX() As Object In {New Object() {2, 0, "5c.hyd"}, New Object() {2, 1, "5c.in"}, New Object() {4, 2, "res.csv"}, New Object() {4, 2, "all.csv"}}
                     v.lstHydros.SelectedIndex = arrX(0)
                     v.cmbHydro.SelectedIndex = v.cmbHydro.Items.Count - 1
                     LorroLinTests.OnShown(Of FormExport)(Sub(x)
                                                              x.cmbFormat.SelectedIndex = arrX(1)
+                                                             x.chkAll.Checked = arrX(2) = "all.csv"
                                                              x.SaveFileDlg.FileName = strWork & "/" & arrX(2)
                                                              LorroLinTests.Answer("Save")
                                                              x.cmdExport.PerformClick()
@@ -162,7 +182,8 @@ Public Class RunTests
         Assert.Equal({"4A", "4C", "5C", "6A", "6APre-Adj", "6AInflow", "6AOutflow", "6AElevation"}, arrSeen)
         Assert.StartsWith("PROGRAM GALRERIX2.5HYDRO" & vbCrLf & "IMPORTHYDRO GalreRix3 5C" & vbCrLf & "TIME   1      0      5", File.ReadAllText(strWork & "/5c.hyd"))
         Assert.StartsWith("007     1    5C     192", File.ReadAllText(strWork & "/5c.in"))
-        Assert.Contains("Name,6A_ELEVATION" & vbCrLf & "Peak(cfs),101.", File.ReadAllText(strWork & "/res.csv"))
+        Assert.Contains("Name,6A_ELEVATION" & vbCrLf & "Peak(cfs),108.", File.ReadAllText(strWork & "/res.csv"))
+        Assert.Equal({"Pre-Adj", "Inflow", "Outflow", "Elevation"}, From l In File.ReadAllLines(strWork & "/all.csv") Where l.StartsWith("Name,6A_") Select l.Substring(8))
     End Sub
 
     <Fact>
