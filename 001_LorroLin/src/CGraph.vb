@@ -110,6 +110,10 @@ Public Class CGraph
         intTX = intXStart - strYMax.Length * 10 - 5
         If intTX < 1 Then intTX = 1
         pGraph.DrawString(strYMax, labelFont, textBrush, intTX, intYStart - 5)
+        blackPen.Dispose()
+        newPen.Dispose()
+        labelFont.Dispose()
+        textBrush.Dispose()
 
     End Sub
 
@@ -243,6 +247,10 @@ Public Class CGraph
             End If
         End If
 Cleanup:
+        redPen.Dispose()
+        bluePen.Dispose()
+        labelFont.Dispose()
+        textBrush.Dispose()
     End Sub
 
     Public Sub DrawGraph(pGraph As Drawing.Graphics)

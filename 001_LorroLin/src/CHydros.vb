@@ -172,13 +172,13 @@ Public Class CHydros
                                     End If
                                     ' A time 0 point with positive flow is still stored, and it
                                     ' leads to warning 216 when the hydrograph is finished.
-                                    If intTimeVal = 0 Then
+                                    If intTimeVal = 0 And dblFlowVal >= 0 And dblFlowVal < 1000000 Then
                                         blnNeedsZero = False
                                         If dblFlowVal = 0 Then
                                             blnZeroVal = True
                                         End If
                                     End If
-                                    If intTimeVal = 1500 Then
+                                    If intTimeVal = 1500 And dblFlowVal >= 0 And dblFlowVal < 1000000 Then
                                         blnNeedsFinal = False
                                     End If
                                     If intTimeVal > 1500 Then

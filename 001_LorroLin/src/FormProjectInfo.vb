@@ -176,9 +176,10 @@ Public Class FormProjectInfo
             If pProj.blnOverride Then
                 chkOverride.Visible = True
                 chkOverride.Enabled = False
+            Else
+                chkOverride.Visible = False
+                chkOverride.Enabled = False
             End If
-            chkOverride.Visible = False
-            chkOverride.Enabled = False
         End If
 
         cmbPathType.Text = pProj.strPathType

@@ -338,8 +338,7 @@ Public Class FormRouting
                     txtSideN.Focus()
                     Exit Function
                 End If
-                ' Zero passes here even though the message says greater than 0.
-                If CDbl(txtSideN.Text) < 0 Or CDbl(txtSideN.Text) >= 0.1 Then
+                If CDbl(txtSideN.Text) <= 0 Or CDbl(txtSideN.Text) >= 0.1 Then
                     MsgBox("Left Manning's N must be numeric and greater than 0 and less than 0.1.")
                     txtSideN.Focus()
                     Exit Function
@@ -349,7 +348,7 @@ Public Class FormRouting
                     txtBottomN.Focus()
                     Exit Function
                 End If
-                If CDbl(txtBottomN.Text) < 0 Or CDbl(txtBottomN.Text) >= 0.1 Then
+                If CDbl(txtBottomN.Text) <= 0 Or CDbl(txtBottomN.Text) >= 0.1 Then
                     MsgBox("Bottom Manning's N must be numeric and greater than 0 and less than .1.")
                     txtBottomN.Focus()
                     Exit Function
@@ -361,7 +360,7 @@ Public Class FormRouting
                         txtVelocity.Focus()
                         Exit Function
                     End If
-                    If CInt(txtVelocity.Text) < 0 And CInt(txtVelocity.Text) <= 99 Then
+                    If CInt(txtVelocity.Text) < 0 Or CInt(txtVelocity.Text) > 99 Then
                         MsgBox("Max Velocity must be numeric greater than 0 and less than 99.")
                         txtVelocity.Focus()
                         Exit Function
@@ -372,7 +371,7 @@ Public Class FormRouting
                         txtDepth.Focus()
                         Exit Function
                     End If
-                    If CInt(txtDepth.Text) < 0 And CInt(txtDepth.Text) <= 99 Then
+                    If CInt(txtDepth.Text) < 0 Or CInt(txtDepth.Text) > 99 Then
                         MsgBox("Max Depth must be numeric greater than 0 and less than 99.")
                         txtDepth.Focus()
                         Exit Function

@@ -98,7 +98,7 @@ Public Class FormSubarea
             pSubarea.blnClearLateral = chkClearLateral.Checked
         End If
         ' The frequency combobox is used only for a Subarea when overriding is allowed. With no
-        ' frequency selected none of the cases match and intFreq stays 0.
+        ' frequency selected the project storm is used.
         If pSubarea.intOps = 0 Then
             If blnCanOverride = True Then
                 Select Case cmbFrequency.SelectedIndex
@@ -112,7 +112,7 @@ Public Class FormSubarea
                     Case 3 'this index is 100 for 100 year
                         intFreq = 100 '100 year
                     Case Else
-                        'It should never take this path
+                        intFreq = pSubarea.intProjStorm 'no frequency picked, run at the project storm
                 End Select
             Else
                 intFreq = pSubarea.intProjStorm
@@ -242,9 +242,9 @@ Public Class FormSubarea
                 Return True
             Else
                 If cmbSplit.SelectedIndex = 1 Then
-                    ' CInt rounds before the range test, so 0.4 becomes 0 and 99.6 becomes 100,
-                    ' and both are rejected even though IsNumeric accepted them.
-                    If CInt(txtSplit.Text) <= 0 Or CInt(txtSplit.Text) >= 100 Then 'outside limits
+                    ' The value is rounded as CInt would before the range test, so 0.4 becomes 0 and
+                    ' 99.6 becomes 100, and both are rejected even though IsNumeric accepted them.
+                    If Math.Round(CDbl(txtSplit.Text)) <= 0 Or Math.Round(CDbl(txtSplit.Text)) >= 100 Then 'outside limits
                         MsgBox("Split percentage must be greater than 0 but less than 100.")
                         cmbSplit.Focus()
                         Return True
@@ -252,7 +252,7 @@ Public Class FormSubarea
                 Else
                     ' Every split index except 1 is a flow, accepted from 1 to 9,999,999 after
                     ' rounding.
-                    If CInt(txtSplit.Text) <= 0 Or CInt(txtSplit.Text) > 9999999 Then 'outside limits
+                    If Math.Round(CDbl(txtSplit.Text)) <= 0 Or Math.Round(CDbl(txtSplit.Text)) > 9999999 Then 'outside limits
                         MsgBox("Split flow must be greater than 0 but less than 9,999,999.")
                         cmbSplit.Focus()
                         Return True
@@ -957,7 +957,7 @@ Public Class FormSubarea
         'delete a channel routing
         Dim strMsg As String
 
-        If pSubarea.pReservoir Is Nothing = False Then
+        If pReservoir Is Nothing = False Then
             'There is a reservoir so this routing is the routing after the reservoir
             strMsg = "Do you want to delete the routing after the reservoir for this subarea?"
         Else
@@ -991,7 +991,7 @@ Public Class FormSubarea
         HelpProv.SetHelpKeyword(cmbBank, strFile & "#Bank")
         'Lateral Bank
         HelpProv.SetHelpKeyword(lblBank2, strFile & "#Lateral")
-        HelpProv.SetHelpKeyword(cmbBank2, strFile & "#Latteral")
+        HelpProv.SetHelpKeyword(cmbBank2, strFile & "#Lateral")
         'Clear Bank
         HelpProv.SetHelpKeyword(lblClearBank, strFile & "#Clear")
         HelpProv.SetHelpKeyword(cmbClearBank, strFile & "#Clear")

@@ -208,6 +208,7 @@ Public Class FormViewHydros
             pCurve = Me.lstHydros.SelectedItem
             frmExp.SetupForm(pCurve, lngType)
             frmExp.ShowDialog()
+            frmExp.Dispose()
         End If
     End Sub
 End Class
