@@ -58,7 +58,6 @@ Public Class CResults
         Dim strValue As String
 
         If strLine.Substring(0, 1) = "+" Then
-            blnHasResults = True
             'Line 1 Values
             If Not blnRoutingOnly Then
                 ' With blnRoutingOnly, the id, bank, area and flow fields keep their earlier
@@ -95,8 +94,7 @@ Public Class CResults
             strValue = strLine.Substring(91, 5).Trim
             dblZ = CDbl(strValue)
 
-            ' blnHasResults is already True here, so this block runs only when blnRoutingOnly is
-            ' False.
+            ' With blnRoutingOnly, this block runs only on the record's first "+" line.
             If Not blnHasResults Or Not blnRoutingOnly Then
                 strValue = strLine.Substring(97, 8).Trim
                 intSplit = CLng(strValue)

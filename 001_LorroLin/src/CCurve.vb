@@ -303,7 +303,9 @@ Public Class CCurve
     Public Sub InsertIn(ByVal dblX As Double, ByVal dblY As Double, Optional ByVal dblZ As Double = 0)
         Dim intXIn As Long
         Dim pPoint As CCurvePoint
-        If arrPoints.Count = 0 Then
+        If strPointType <> "double" Then
+            InsertIn(CLng(dblX), dblY, dblZ)
+        ElseIf arrPoints.Count = 0 Then
             pPoint = New CCurvePoint(dblX, dblY, dblZ, 0, 0)
             arrPoints.Add(pPoint)
         Else
@@ -311,8 +313,8 @@ Public Class CCurve
             Dim intLastX As Long
             Dim intPlace As Long
             Dim bolFound As Boolean
-            ' Any exception, such as a list of CIntPoint or an X too large for Long after scaling,
-            ' is swallowed and the point may simply not be added.
+            ' Any exception, such as an X too large for Long after scaling, is swallowed and the
+            ' point may simply not be added.
             Try
                 ' X values are compared in thousandths rounded to Long, so 1.2341 and 1.2344 both
                 ' become 1234 and count as the same point.
@@ -355,15 +357,17 @@ Public Class CCurve
         End If
     End Sub
     ''' <summary>
-    ''' Integer-curve form with exact X comparison. The argument type picks the overload, so a Long
-    ''' X expects the list to hold CIntPoint.
+    ''' Integer-curve form with exact X comparison. A whole-number X on a double curve goes to the
+    ''' Double form.
     ''' </summary>
     Public Sub InsertIn(ByVal intXIn As Long, ByVal dblY As Double, Optional ByVal dblZ As Double = 0)
         Dim intNewX As Long
         Dim intX As Long
         Dim intLastX As Long
         Dim pPoint As CIntPoint
-        If arrPoints.Count = 0 Then
+        If strPointType = "double" Then
+            InsertIn(CDbl(intXIn), dblY, dblZ)
+        ElseIf arrPoints.Count = 0 Then
             pPoint = New CIntPoint(intXIn, dblY, dblZ)
             arrPoints.Add(pPoint)
         Else

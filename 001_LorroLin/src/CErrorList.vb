@@ -104,6 +104,7 @@ Public Class CErrorList
                 pError.strName = strLoc
                 pError.strError = strErr
                 arrErrors.Add(pError)
+                intMaxError = CError.ERROR_TYPE.FATAL
             End If
         End If
     End Sub

@@ -79,8 +79,8 @@ Public Class CHydrograph : Inherits CCurve : Implements IComparable
         Dim intX2 As Long
 
         intOutVolume = 0
-        ' With two points or fewer the volume stays 0.
-        If arrPoints.Count > 2 Then
+        ' With fewer than two points the volume stays 0.
+        If arrPoints.Count > 1 Then
             pPoint = arrPoints(0)
             dblY1 = pPoint.dblY
             intX1 = pPoint.intX

@@ -258,6 +258,7 @@ Public Class CHydros
         Dim lngTimeVal As Long
         Dim dblFlowVal As Double
         Dim pErrors As CErrorList
+        Dim lngErrCount As Long
 
         Const ERROR_LOAD_LINE1 As Integer = 200
         Const ERROR_LOAD_FILE As Integer = 201
@@ -318,6 +319,7 @@ Public Class CHydros
                                         strCol = strIn.Substring(intIndex * 13 + 6, 5)
                                         ' A pair whose time field is blank is skipped.
                                         If strCol.Trim.Length > 0 Then
+                                            lngErrCount = pErrors.GetErrorCount
                                             strCol = objFileIO.ReplaceBlank(strCol, "0")
                                             If Not IsNumeric(strCol) Then
                                                 pErrors.AddError(CError.ERROR_TYPE.FATAL, ERROR_LOAD_MINCOL, "HYDRO LOAD", "GALRERIX2IN", "Time must be a numeric value.  Value=" & strCol)
@@ -331,8 +333,8 @@ Public Class CHydros
                                             Else
                                                 dblFlowVal = CDbl(strCol)
                                             End If
-                                            ' Skip the point when no hydrograph has been started
-                                            If nHydro IsNot Nothing Then
+                                            ' Skip the point when no hydrograph has been started or a field is not numeric
+                                            If nHydro IsNot Nothing And pErrors.GetErrorCount = lngErrCount Then
 
                                                 nHydro.AddIntPoint(lngTimeVal, dblFlowVal, 0, 0)
 

@@ -495,7 +495,8 @@ nextstep:
         If intScs > 0 And intScs < 100 And dblRain > 0 Then
             dblTemp = 1000 / intScs - 10
             dblRunoff = ((dblRain - 0.2 * dblTemp) ^ 2) / (dblRain + 0.8 * dblTemp)
-            If dblRunoff < 0 Then
+            ' Rain below the initial abstraction 0.2S gives no runoff.
+            If dblRain < 0.2 * dblTemp Then
                 dblRunoff = 0
             End If
 

@@ -414,7 +414,7 @@ Public Class COpsSubarea
             'Find the subarea number etc
             strTemp2 = strTemp2 & pUtils.FillString(Format(intId, "000"), 5) & strJct & " "
             'Need to find the proper rain curve ID
-            pRainCurve = pRainCurves.FindCurve("J'" & strTemp)
+            pRainCurve = pRainCurves.FindCurve("J" & strTemp)
             If pRainCurve Is Nothing Then
                 pErrors.AddError(CError.ERROR_TYPE.FATAL, 1020, "SUBAREA", intId & strHydroBank & strJct, "Unable to find Rain Mass Curve 'J" & strTemp & "'.  GalreRix will not be able to run.")
                 strRet = "J" & strTemp

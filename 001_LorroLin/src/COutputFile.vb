@@ -312,11 +312,11 @@ PassOne:            Print(1, strCode)
                 'determine if any subareas (operations) have invalid reservoir information
                 For i = 0 To pProj.arrData.Count - 1
                     COp = pProj.arrData.Item(i)
-                    pSub = COp
+                    pSub = TryCast(COp, COpsSubarea)
                     ' Only subareas with a reservoir are checked. All others are passed over.
-                    If Not pSub.pReservoir Is Nothing Then
+                    If pSub IsNot Nothing AndAlso Not pSub.pReservoir Is Nothing Then
                         'see if routing was off and only adjustment information is reported
-                        If pSub.pReservoir.IsAdjustOnly = True Then
+                        If pSub.pReservoir.IsAdjustOnly = True And Not pSub.pReservoir.pResults Is Nothing Then
                             'report the variable output
                             Dim iTotQTime As Integer
                             Dim iTotQ As Integer
@@ -356,7 +356,7 @@ PassOne:            Print(1, strCode)
                             End If
                         End If
                         'determine if fattening reduced the flow
-                        If pSub.pReservoir.pResults.pRes.blnFattening = True Then
+                        If Not pSub.pReservoir.pResults Is Nothing AndAlso pSub.pReservoir.pResults.pRes.blnFattening = True Then
                             'compare the Pre-Fat flow
                             If pSub.pReservoir.pResults.dblAdjVol > pSub.pReservoir.pResults.dblFatVol Then
                                 pErrors.AddError(CError.ERROR_TYPE.WARNING, 1260, "FATTENING", pSub.pReservoir.intId & pSub.pReservoir.strHydroBank, "Fattening reduced the volume of the hydrograph.  It is recommended to remove fattening from the model.")
@@ -455,6 +455,8 @@ PassOne:            Print(1, strCode)
                             While strTmp.Length > intPageWidth
                                 'find the last space in the line
                                 lngPt = strTmp.LastIndexOf(" ", intPageWidth)
+                                ' No space after the message column: the word is cut at the page width.
+                                If lngPt <= 45 Then lngPt = intPageWidth
                                 If lngPt > 0 Then
                                     strOut = strOut & strTmp.Substring(0, CInt(lngPt)) & strCode
                                     strTmp = "                                             " & strTmp.Substring(CInt(lngPt))
@@ -463,7 +465,7 @@ PassOne:            Print(1, strCode)
                             End While
                             strOut = strOut & strTmp 'add the remaining part of the line to the output file
                         End If
-                        If intPos + 1 > intPageLines Then
+                        If intPos + intEndLine > intPageLines Then
                             lngPageNum = lngPageNum + 1
                             Print(1, strCheck)      'print the page break
                             Print(1, strCopyRt)       'print the startup lines

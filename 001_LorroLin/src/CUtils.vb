@@ -15,7 +15,7 @@ Public Class CUtils
         Dim strWord2 As String
         Dim strLine2 As String
         Dim intX As Short
-        Dim intIndex As Short
+        Dim intIndex As Short = -1
 
         ' intPlace equal to the line length is allowed and yields an empty word.
         If intPlace > strLine.Length Then
@@ -32,17 +32,17 @@ Public Class CUtils
         intX = strLine.Length - strLine2.Length
         If intX < strLine.Length Then
             intIndex = strLine.IndexOf(strChar, intX)
-            ' With no separator, the rest of the line from intPlace is returned.
-            If intIndex > 0 Then
+            ' With no separator, the rest of the line from intX is returned.
+            If intIndex >= 0 Then
                 strWord2 = strLine.Substring(intX, intIndex - intX)
             Else
-                strWord2 = strLine.Substring(intPlace)
+                strWord2 = strLine.Substring(intX)
             End If
         Else
             strWord2 = ""
         End If
         strWord = strWord2
-        ' An all-blank remainder leaves intIndex at 0, so the result is 1 with an empty word.
+        ' An all-blank remainder leaves intIndex at -1, so the result is -1 with an empty word.
         If intIndex >= 0 Then
             intIndex = intIndex + 1
         End If
@@ -180,8 +180,7 @@ Public Class CUtils
         If intPos >= 0 Then
             GetFileTitle = strFile.Substring(intPos + 1)
         Else
-            ' A bare name with no backslash gives "", not the name.
-            GetFileTitle = ""
+            GetFileTitle = strFile
         End If
         GetFileTitle = RemoveExt(GetFileTitle)
     End Function
@@ -191,7 +190,7 @@ Public Class CUtils
         If intPos >= 0 Then
             GetFileName = strFile.Substring(intPos + 1)
         Else
-            GetFileName = ""
+            GetFileName = strFile
         End If
     End Function
     ''' <summary>

@@ -2,8 +2,7 @@ Imports Microsoft.VisualBasic.FileIO
 Public Class FormDirectory
     Private Sub cmdPath_Click(sender As Object, e As EventArgs) Handles cmdPath.Click
         FolderBrowserDlg.ShowNewFolderButton = True
-        FolderBrowserDlg.ShowDialog()
-        txtPath.Text = FolderBrowserDlg.SelectedPath
+        If FolderBrowserDlg.ShowDialog() = DialogResult.OK Then txtPath.Text = FolderBrowserDlg.SelectedPath
     End Sub
 
     Private Sub cmdInstall_Click(sender As Object, e As EventArgs) Handles cmdInstall.Click

@@ -197,6 +197,8 @@ Public Class FormErrors
                     ' 76 characters. The remainder is 45 + 44 = 89 characters, so it wraps again.
                     Do Until sMSGremnder.Length <= nPageWidth
                         nPos = sMSGremnder.LastIndexOf(" ", nPageWidth)
+                        ' No space after the message column: the word is cut at the page width.
+                        If nPos <= 45 Then nPos = nPageWidth
                         If nPos > 0 Then
                             sHeader = sHeader + sMSGremnder.Substring(0, nPos) + sCRLF
                             ' The kept space from Substring(nPos) plus 45 spaces puts continuation

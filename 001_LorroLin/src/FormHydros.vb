@@ -173,6 +173,8 @@ Public Class FormHydros
                                 End If
                             End If
                         Loop
+                        ' The last block may end at the end of the file.
+                        If strHydro.Length > 0 Then pTheseHydros.DecodeHydrograph(strVersion, strHydro)
 
                     End If
                 Finally

@@ -60,15 +60,15 @@ Public Class FormOptions
 
         strtext = txtPageLines.Text
         If strtext Is Nothing Then strtext = ""
-        If IsNumeric(strtext) Then
+        If IsNumeric(strtext) AndAlso Math.Abs(CDbl(strtext)) <= Short.MaxValue Then
             ' CInt rounds before narrowing to Short, so "65.5" becomes 66. A value outside the
-            ' Short range throws here and is not caught.
+            ' Short range is not taken.
             pIniFile.intPageLines = CShort(CInt(strtext))
         End If
 
         strtext = txtWidth.Text
         If strtext Is Nothing Then strtext = ""
-        If IsNumeric(strtext) Then
+        If IsNumeric(strtext) AndAlso Math.Abs(CDbl(strtext)) <= Short.MaxValue Then
             pIniFile.intPageWidth = CShort(CInt(strtext))
         End If
 

@@ -105,6 +105,8 @@ Public Class FormProjectInfo
 
             Next
 
+            ' A curve set missing from the list falls back to the first one.
+            If intSelect < 0 And cmbCurveSet.Items.Count > 0 Then intSelect = 0
             If intSelect >= 0 Then
                 ' Setting the index raises cmbCurveSet_SelectedIndexChanged and runs UpdateCurves
                 ' before the rain fields below are copied. That is why UpdateCurves is called
@@ -777,6 +779,10 @@ Public Class FormProjectInfo
         Dim lStart As Long
 
         'renumbers project starting with user input start number.
+        If Not IsNumeric(txtStartNum.Text) Then
+            MsgBox("Subarea Start Number must be numeric value between 1 and 99000", MsgBoxStyle.OkOnly, "Error")
+            Exit Sub
+        End If
         lStart = CLng(txtStartNum.Text)
 
         If MsgBox("Do you want to renumber your project starting with " & txtStartNum.Text & "?", MsgBoxStyle.YesNo, "Renumber Subareas") = MsgBoxResult.Yes Then
@@ -849,6 +855,7 @@ Public Class FormProjectInfo
 
 
         SetInfo = CType(Me.cmbCurveSet.SelectedItem, CCurveInfo)
+        If SetInfo Is Nothing Then Exit Sub
 
         ' get list of compatable curves
         blnR1 = False

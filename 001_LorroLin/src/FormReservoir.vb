@@ -429,9 +429,9 @@ Public Class FormReservoir
         Dim pPoint As CCurvePoint
         Dim i As Long
 
-        dblStage = Format("0.00", CDbl(txtStage.Text))
-        dblStorage = Format("0.000", CDbl(txtStorage.Text))
-        dblDischarge = Format("0.00", CDbl(txtDischarge.Text))
+        dblStage = Format(CDbl(txtStage.Text), "0.00")
+        dblStorage = Format(CDbl(txtStorage.Text), "0.000")
+        dblDischarge = Format(CDbl(txtDischarge.Text), "0.00")
         For i = 0 To pRes.pRes.arrPoints.Count - 1
             pPoint = pRes.pRes.arrPoints(i)
             If dblStage <= pPoint.dblY Then
@@ -559,12 +559,16 @@ Public Class FormReservoir
             Dim strToken3 As String
             Dim intPos1 As Integer
 
-            ' The current curve is cleared only after a file has been chosen.
+            ' The current curve is cleared only after the chosen file is opened.
             strFilename = OpenDlg.FileName
+            Try
+                FileOpen(1, strFilename, OpenMode.Input)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error")
+                Exit Sub
+            End Try
             ' empty the current points array
             pRes.pRes.arrPoints.Clear()
-
-            FileOpen(1, strFilename, OpenMode.Input)
 
             intCount = 0
             Do While Not EOF(1)

@@ -206,7 +206,7 @@ Partial Class FormRouting
         Me.txtWidth.MaxLength = 7
         Me.txtWidth.Name = "txtWidth"
         Me.HelpProv.SetShowHelp(Me.txtWidth, True)
-        Me.txtWidth.Size = New System.Drawing.Size(100, 20)
+        Me.txtWidth.Size = New System.Drawing.Size(64, 20)
         Me.txtWidth.TabIndex = 29
         '
         'txtSlope

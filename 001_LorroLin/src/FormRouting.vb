@@ -432,7 +432,7 @@ Public Class FormRouting
                 Else
                     txtWidth.Text = Format$(pRouting.dblDiameter, "0.00")
                 End If
-            ElseIf pRouting.intType = 5 Then
+            ElseIf pRouting.intType = 5 Or pRouting.intType = 6 Then
                 If pRouting.intWidth <= 0 Then
                     txtWidth.Text = "0"
                 Else

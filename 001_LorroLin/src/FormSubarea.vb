@@ -77,12 +77,12 @@ Public Class FormSubarea
             'Truncate name to 5 characters
             strTemp = strTemp.Substring(0, 5)
         End If
-        ' These conversions run for every operation, but ErrorCheck tests the boxes only for
-        ' operations that show them, so each box must hold numeric text even while hidden. CType
-        ' rounds halves to even, so "12.5" saves as 12 and "13.5" as 14.
-        pSubarea.intTC = CType(txtTc.Text, Integer) 'time of concentration in minutes
-        pSubarea.intArea = CType(txtArea.Text, Integer) 'area in acres
-        pSubarea.intImp = CType(txtImp.Text, Integer) 'percent impervious
+        ' ErrorCheck tests the boxes only for operations that show them, so a hidden box that does
+        ' not hold a number keeps the operation's value. CType rounds halves to even, so "12.5"
+        ' saves as 12 and "13.5" as 14.
+        If IsNumeric(txtTc.Text) Then pSubarea.intTC = CType(txtTc.Text, Integer) 'time of concentration in minutes
+        If IsNumeric(txtArea.Text) Then pSubarea.intArea = CType(txtArea.Text, Integer) 'area in acres
+        If IsNumeric(txtImp.Text) Then pSubarea.intImp = CType(txtImp.Text, Integer) 'percent impervious
         pSubarea.strSoil = cmbSoils.Text 'the soil curve name
         Dim pRain As CCurveInfo
         ' The selected item is a CCurveInfo added in SetupForm and carries the RAIN key set there.

@@ -96,6 +96,7 @@ Public Class LorroLinTests
         Dim f As New FormMain
         Dim blnRefused As Boolean
         f.pProj.strProjectPath = strWork
+        f.pProj.strUseCurveSet = "GONE"
         OnShown(Of FormProjectInfo)(Sub(p)
                                         p.txtProject.Text = "Canyon Creek"
                                         p.txtJobNum.Text = "0"
@@ -125,6 +126,7 @@ Public Class LorroLinTests
         Assert.True(blnRefused)
         With f.pProj
             Assert.Equal("Canyon Creek", .strProjectName)
+            Assert.Equal("VC2016", .strUseCurveSet)
             Assert.Equal(12, .intJobNum)
             Assert.Equal(10, .intStartNum)
             Assert.Equal(25, .intStorm)
@@ -161,6 +163,9 @@ Public Class LorroLinTests
         Next
         CType(f.pProj.arrData(1), COpsSubarea).pReservoir = New COpsReservoir With {.intId = 3}
         OnShown(Of FormProjectInfo)(Sub(p)
+                                        p.txtStartNum.Text = "x"
+                                        Answer("OK")
+                                        p.cmdRenumber.PerformClick()
                                         p.txtStartNum.Text = "20"
                                         Answer("Yes")
                                         Answer("OK")
@@ -193,10 +198,11 @@ Public Class LorroLinTests
                 s.cmdAddEdit.PerformClick()
                 OnShown(Of FormReservoir)(Sub(v)
                                               v.chkReservoir.Checked = True : v.txtSpill.Text = "104.5" : v.txtFree.Text = "110"
-                                              For Each arrP() As String In {New String() {"100", "0", "0"}, New String() {"105", "2.5", "50"}, New String() {"110", "6.125", "300"}}
+                                              For Each arrP() As String In {New String() {"100", "0", "0"}, New String() {"105.004", "2.5", "50"}, New String() {"110", "6.125", "300"}}
                                                   v.txtStage.Text = arrP(0) : v.txtStorage.Text = arrP(1) : v.txtDischarge.Text = arrP(2)
                                                   v.cmdAddPoint.PerformClick()
                                               Next
+                                              Assert.Equal(105.0, CType(v.pRes.pRes.arrPoints(1), CCurvePoint).dblY)
                                               v.SaveDlg.FileName = strCsv
                                               Answer("Save") : Answer("OK")
                                               v.cmdExport.PerformClick()
@@ -207,7 +213,9 @@ Public Class LorroLinTests
                                           End Sub)
                 s.cmdAddRes.PerformClick()
             End Sub,
-            Sub(s) s.cmbBank2.SelectedIndex = 1,
+            Sub(s)
+                s.cmbBank2.SelectedIndex = 1 : s.txtTc.Text = "x"
+            End Sub,
             Sub(s)
                 s.cmbBank2.SelectedIndex = 2 : s.cmbSplit.SelectedIndex = 1 : s.txtSplit.Text = "40"
                 OnShown(Of FormRouting)(Sub(r)
@@ -281,6 +289,9 @@ Public Class LorroLinTests
                                 End Sub)
         Run(f, f.mnuOptions)
         OnShown(Of FormDirectory)(Sub(d)
+                                      Answer("Cancel")
+                                      d.cmdPath.PerformClick()
+                                      Assert.Equal(strWork, d.txtPath.Text)
                                       d.txtPath.Text = strWork & "/run"
                                       d.cmdInstall.PerformClick()
                                   End Sub)
@@ -303,7 +314,7 @@ Public Class LorroLinTests
         File.WriteAllText(strWork & "/lib.hyd", "PROGRAM GALRERIX2.5HYDRO")
         File.WriteAllText(strWork & "/src.hyd", "PROGRAM GALRERIX2.5HYDRO" & vbCrLf & "IMPORTHYDRO GalreRix3 HYD1" & vbCrLf & "DESC from a hyd file" & vbCrLf & "TIME   1      0    300   1500" & vbCrLf & "FLOW   1   0.00  40.00   0.00" & vbCrLf)
         File.WriteAllText(strWork & "/src.csv", "Name,CSV1" & vbCrLf & "0,0" & vbCrLf & "120,15.5" & vbCrLf & "1500,0" & vbCrLf)
-        File.WriteAllText(strWork & "/deck.in", "005    12  101A Header place holder" & vbCrLf & "007    12  101A     250" & vbCrLf & "008  5    0       0  300      20  600      80  900      30 1500       0" & vbCrLf & "006    12  101A" & vbCrLf)
+        File.WriteAllText(strWork & "/deck.in", "005    12  101A Header place holder" & vbCrLf & "007    12  101A     250" & vbCrLf & "008  5    0       0  300      20  600      80  900      30 1500       0" & vbCrLf)
         f.pProj.strProjectPath = strWork
         f.pProj.strImpHydroFile = "lib.hyd"
         OnShown(Of FormHydros)(Sub(h)
@@ -379,6 +390,46 @@ Public Class LorroLinTests
         Assert.Equal("K50", pProj.pRainCurves.FindRainCurve("RAIN1").strName)
         Assert.Contains("056000006012L16", pSub.CreateCard(12, "", pProj.pRainCurves, False))
         Assert.Equal(0, pSub.GetErrors.GetErrorCount)
+    End Sub
+
+    <Fact>
+    Public Sub ScsFatteningGivesNoRunoffBelowTheInitialAbstraction()
+        ' CN 50: S = 10 in, so 1 in of rain stays under the 2 in abstraction.
+        Dim pRes As New COpsReservoir With {.intId = 6, .strHydroBank = "A", .intFatten = 1, .intScs = 50, .dblRain = 1}
+        Dim pProj As New CProject
+        pProj.ReloadIniFile()
+        Assert.Contains("1.00000    0.00", pRes.CreateCard(1, "100", pProj.pRainCurves))
+    End Sub
+
+    <Fact>
+    Public Sub WordsSkipLeadingBlanksAndEndAtTheLineEnd()
+        Dim pU As New CUtils
+        Dim strWord As String = ""
+        Assert.Equal(5, pU.GetWord("J 10 ", strWord, 2))
+        Assert.Equal("10", strWord)
+        Assert.Equal(-1, pU.GetWord("J 10 ", strWord, 5))
+        Assert.Equal(-1, pU.GetWord("0:P16:   J Zone", strWord, 6, ":"))
+        Assert.Equal("J Zone", strWord)
+    End Sub
+
+    <Fact>
+    Public Sub WholeNumberPointGoesOnADoubleCurve()
+        Dim pCurve As New CReservoirCurve
+        pCurve.InsertIn(0.5, 1)
+        pCurve.InsertIn(2, 3)
+        Assert.Equal({0.5, 2.0}, From p As CCurvePoint In pCurve.arrPoints Select p.dblX)
+    End Sub
+
+    <Fact>
+    Public Sub FixedVelocityRoutingTakesAutoWidthOverTypedText()
+        Dim r As New FormRouting
+        r.SetupForm(New COpsRouting With {.intType = 6, .intLength = 800, .dblSlope = 0.01, .intWidth = 10, .dblSideN = 0.014, .dblBottomN = 0.014, .intMaxVel = 6})
+        r.Show()
+        r.txtWidth.Text = "abc"
+        r.chkAutoPipe.Checked = True
+        r.cmdOk.PerformClick()
+        Assert.True(r.blnOk)
+        Assert.Equal(-1, r.pRouting.intWidth)
     End Sub
 
     <Fact>

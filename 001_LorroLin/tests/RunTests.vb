@@ -16,10 +16,10 @@ Public Class RunTests
         pBase.Dispose()
     End Sub
 
-    Private Sub WriteIni(blnDebug As Boolean)
+    Private Sub WriteIni(blnDebug As Boolean, Optional strMore As String = "")
         ' The editor copies the report it is handed into seen/.
         Directory.CreateDirectory(strWork & "/seen")
-        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=cp -t " & strWork & "/seen" & vbCrLf & "bDebug=" & blnDebug & vbCrLf)
+        pBase.WriteIni(pBase.strHere & "/VCRAIN.DAT", "sEditor=cp -t " & strWork & "/seen" & vbCrLf & "bDebug=" & blnDebug & vbCrLf & strMore)
     End Sub
 
     ''' <summary>Closes the next FormErrors shown and hands back the errors it lists.</summary>
@@ -80,7 +80,7 @@ Public Class RunTests
         f.mnuRunModel.PerformClick()
         Dim strDeck As String = File.ReadAllText(strWork & "/GalreRix.dat")
         Dim strReport As String = File.ReadAllText(strWork & "/canyon.out")
-        For Each strCard As String In {"006     1  001A 056020006012J16", "006     1  004C 010      099P16", "007     1    5C     120", "111  104.50", "0090561 14", "010J165037", "010P165037"}
+        For Each strCard As String In {"006     1  001A 056020006012J16", "006     1  004C 010      099J16", "007     1    5C     120", "111  104.50", "0090561 14", "010J165037"}
             Assert.Contains(strCard, strDeck)
         Next
         Assert.True(File.Exists(strWork & "/TAPE04") And File.Exists(strWork & "/TAPE06"))
@@ -132,6 +132,24 @@ Public Class RunTests
         Assert.Contains("Fatal      Err7     GALRERIX         7A  Processing discontinued because time of concentration", File.ReadAllText(strWork & "/canyon.out"))
         Assert.Empty(Directory.GetFiles(strWork, "TAPE0*"))
         Assert.False(File.Exists(strWork & "/GalreRix.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub NarrowPageCutsLongWordsAndReportGoesOnPastAnUnreachedReservoir()
+        Dim arrOps() As COpsSubarea = FullModel()
+        Dim strCut As String = New String(" "c, 46) & "concentratio" & vbCrLf & New String(" "c, 45) & "n was"
+        WriteIni(False, "iPageWidth=58" & vbCrLf)
+        Dim f As FormMain = NewProject({arrOps(0), New COpsSubarea(NewSub(7, 0, "A")) With {.intTC = 0}, arrOps(5)})
+        LorroLinTests.OnShown(Of FormErrors)(Sub(e)
+                                                 e.SaveFileDlg.FileName = strWork & "/errors.txt"
+                                                 LorroLinTests.Answer("Save")
+                                                 e.cmdSave.PerformClick()
+                                                 e.Close()
+                                             End Sub)
+        f.mnuRunModel.PerformClick()
+        Assert.Contains(strCut, File.ReadAllText(strWork & "/errors.txt"))
+        Assert.Contains(strCut, File.ReadAllText(strWork & "/canyon.out"))
+        Assert.Contains("GalreRix Model Input", File.ReadAllText(strWork & "/canyon.out"))
     End Sub
     '''<summary>Red (curve) pixels of the graph panel above its zero line.</summary>
     Private Shared Function RedAbove(pPanel As Panel) As Integer
@@ -207,5 +225,13 @@ Public Class RunTests
         Assert.Equal(1225, pSub.pReservoir.pResults.intTotQTime)
         Assert.Equal(2.6, CType(pSub.pReservoir.pResults.pRes.arrPoints(4), CIntPoint).dblU)
         Assert.Equal(5, pSub.pResults.pHydro.arrPoints.Count)
+        ' A routing-only decode of a fresh record still reads the subarea fields.
+        Dim pFirst As New CResults
+        pFirst.Decode("+                 9A     60         18        60        18    0       0   0.00000     0.00  0.00        0   056  12   J16  0.20  1205", True)
+        Assert.Equal(12, pFirst.intTc)
+        ' An engine stop is the worst error the run can have.
+        pProj.pErrors.Clear()
+        pProj.pErrors.AddGalreRixError("PROCESSING DISCONTINUED AT NODE 7A        ERROR:    7")
+        Assert.Equal(CError.ERROR_TYPE.FATAL, pProj.pErrors.GetMaxError)
     End Sub
 End Class
