@@ -245,7 +245,7 @@ Friend Class SubArea
             Case "Flood Zone"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> "ESC" Then
+                    e.KeyChar <> Chr(27) Then
                     ValidateKeyPress = True
                 End If
 
@@ -259,7 +259,7 @@ Friend Class SubArea
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "." And _
                     e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> "ESC" Then
+                    e.KeyChar <> Chr(27) Then
                     ValidateKeyPress = True
                 End If
 
@@ -270,7 +270,7 @@ Friend Class SubArea
             Case "% Impervious"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> "ESC" Then
+                    e.KeyChar <> Chr(27) Then
                     ValidateKeyPress = True
                 End If
 
@@ -287,7 +287,7 @@ Friend Class SubArea
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "." And _
                     e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> "ESC" Then
+                    e.KeyChar <> Chr(27) Then
                     ValidateKeyPress = True
                 End If
 

@@ -181,9 +181,9 @@ Friend Class FlowPath
 
 
     ''' <summary>
-    ''' True marks a key to reject. Numeric fields accept digits, "." and Backspace. Street width
-    ''' and Curb also block "." to match their integer conversion. A field not listed here, or Width
-    ''' on a flow type other than Street or Channel, returns False.
+    ''' True marks a key to reject. Numeric fields accept digits, ".", Backspace and Escape.
+    ''' Street width and Curb also block "." to match their integer conversion. A field not listed
+    ''' here, or Width on a flow type other than Street or Channel, returns False.
     ''' </summary>
     Public Function ValidateKeyPress(strVar As String, ByRef e As System.Windows.Forms.KeyPressEventArgs) As Boolean
 
@@ -208,35 +208,35 @@ Friend Class FlowPath
                 ' More than one "." can still get through, for example "1.2.3". SetVariable's
                 ' IsNumeric check then rejects the value.
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "Top Elevation"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "Bottom Elevation"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "Contributing Area"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "% of Sub-area"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
@@ -259,21 +259,21 @@ Friend Class FlowPath
                 End If
             Case "Diameter"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "Mannings"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
                 End If
             Case "Side Slope"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False
@@ -281,14 +281,14 @@ Friend Class FlowPath
             Case "Width"
                 If FlowType = "Street" Then
                     If (e.KeyChar < "0" Or e.KeyChar > "9") And
-                        e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                        e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                         Return True
                     Else
                         Return False
                     End If
                 ElseIf FlowType = "Channel" Then
                     If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> "." And
-                        e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                        e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                         Return True
                     Else
                         Return False
@@ -296,7 +296,7 @@ Friend Class FlowPath
                 End If
             Case "Curb"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And
-                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "ESC" Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Escape) Then
                     Return True
                 Else
                     Return False

@@ -892,9 +892,8 @@ Public Class Form1
         OpenFileDialog1.Filter = "Dorlalix County Tc Files (*.vtc)|*.vtc|All files (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 1
 
-        OpenFileDialog1.ShowDialog()
-
-        If OpenFileDialog1.FileName <> "" Then
+        ' Cancel keeps the name the dialog was given, so only OK opens a file.
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK And OpenFileDialog1.FileName <> "" Then
             ' FileIsOpen becomes true only when ReadFile reports success. Otherwise the controls
             ' and tree keep their previous state.
             FileIsOpen = TcEngine.ReadFile(OpenFileDialog1.FileName)
@@ -908,6 +907,14 @@ Public Class Form1
 
                 TreeView1.Enabled = True
                 TreeView1.Nodes.Clear()
+                ' Nothing is selected in the loaded project, so no edit reaches it by the old
+                ' indexes.
+                ws = -1
+                sa = -1
+                fp = -1
+                UpdateSubAreaGrid()
+                UpdateFlowPathGrid()
+                txtWatershed.Enabled = False
                 MenuItemSave.Enabled = True
                 MenuItemSaveAs.Enabled = True
 
@@ -916,9 +923,8 @@ Public Class Form1
                 txtProject.Text = TcEngine.ProjectName
                 dtpDate.Value = TcEngine.Today
 
-                ' These loops declare local ws, sa and fp that shadow the selection fields, so
-                ' loading leaves the fields unchanged. Nodes are added in engine order, which lets
-                ' a node Index serve as an engine index.
+                ' These loops declare local ws, sa and fp that shadow the selection fields. Nodes
+                ' are added in engine order, which lets a node Index serve as an engine index.
                 For ws As Long = 0 To TcEngine.NumWatersheds - 1
                     Dim tn1 As TreeNode
                     tn1 = New TreeNode(TcEngine.Watersheds(ws).WatershedName)
@@ -1120,6 +1126,17 @@ Public Class Form1
                     TreeView1.SelectedNode.Remove()
                 End If
         End Select
+
+        ' A delete that leaves no node selected raises no AfterSelect under Mono, so the grids
+        ' and the watershed box are cleared here rather than left on the deleted record.
+        If txt.StartsWith("Delete") And TreeView1.SelectedNode Is Nothing Then
+            ws = -1
+            sa = -1
+            fp = -1
+            UpdateSubAreaGrid()
+            UpdateFlowPathGrid()
+            txtWatershed.Enabled = False
+        End If
     End Sub
 
 
@@ -1207,7 +1224,7 @@ Public Class Form1
         Try
 
             ' Compute needs a file name. With none set, the user is asked for one; if still none,
-            ' nothing is written and no results form opens. Exceptions here are discarded.
+            ' nothing is written and no results form opens. An exception here is shown.
             If SaveFileDialog1.FileName = "" Then
                 MenuItemSaveAs_Click(sender, e)
             End If
@@ -1218,6 +1235,7 @@ Public Class Form1
                 results.Show()
             End If
         Catch e2 As Exception
+            MessageBox.Show(e2.Message)
         End Try
     End Sub
 

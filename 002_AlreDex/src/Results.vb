@@ -23,9 +23,9 @@ Partial Public Class Results
 
             If ResultsPath = Nothing Then Return
             ' The results file is the input path with its last extension replaced by ".out", so
-            ' "run.dat" becomes "run.out"; a path with no dot just gets ".out" added.
+            ' "run.dat" becomes "run.out"; a file name with no dot just gets ".out" added.
             Dim locOfDot As Integer = ResultsPath.LastIndexOf(".")
-            If locOfDot <> -1 Then '2.53, might not be inside this if statement anymore
+            If locOfDot > ResultsPath.LastIndexOfAny({"\"c, "/"c}) Then '2.53, might not be inside this if statement anymore
                 ResultsPath = (Microsoft.VisualBasic.Left(ResultsPath, locOfDot)) '2.53, might not be inside this if statement anymore
             End If '2.53, might not be inside this if statement anymore
             ResultsPath = ResultsPath & ".out"
@@ -40,9 +40,7 @@ Partial Public Class Results
 
             While sLine IsNot Nothing
                 sLine = sReader.ReadLine
-                ' An empty string equals Nothing here, so blank lines after the first line are
-                ' dropped from the box.
-                If sLine <> Nothing Then
+                If sLine IsNot Nothing Then
                     ResultsBox.Text = ResultsBox.Text & sLine & Chr(13) & Chr(10)
                 End If
             End While

@@ -375,8 +375,10 @@ Module TcEngine
                     'Initial TC
                     intertime = (60 * 17)
                     ' Cleared so the first path of the first pass starts with no flow instead of a
-                    ' value left by an earlier ComputeTC call.
+                    ' value left by an earlier ComputeTC call, and so the Catch below never divides a
+                    ' Tc already in minutes.
                     Watersheds(Watershed).Areas(Area).Qtot = 0.0#
+                    Watersheds(Watershed).Areas(Area).TimeOfConc = 0.0#
                     ' Fixed-point search on Tc in seconds, starting from a 1020 s guess (17
                     ' minutes). Each pass looks up the intensity for the guess and recomputes C, Q
                     ' and all travel times. It stops once the guess is within 30 s of the summed
@@ -862,7 +864,7 @@ GotOutOfThisMess:
 
         'Read in until the end of file
         aLine = sr.ReadLine()
-        While (aLine <> Nothing)
+        While (aLine IsNot Nothing)
 
 
             ' A MASSCRV line carries a keyword, the zone and the frequency as space-separated
@@ -894,7 +896,7 @@ GotOutOfThisMess:
                     ' A curve may span several TIME/RAIN line pairs, with times and rain values
                     ' appending across them. Each RAIN line must follow its TIME line and hold as
                     ' many values.
-                    Do While aLine.StartsWith("TIME")
+                    Do While aLine IsNot Nothing AndAlso aLine.StartsWith("TIME")
                         ' Drops the first two tokens of the line; the values start at the third
                         ' token.
                         n = aLine.IndexOf(" ")
@@ -1071,7 +1073,7 @@ GotOutOfThisMess:
         Dim n As Int32
         Do
             aLine = sr.ReadLine()
-            If aLine = Nothing Then
+            If aLine Is Nothing Then
                 Exit Do
             End If
 
@@ -1599,8 +1601,9 @@ GotOutOfThisMess:
                 'Use the calculated size
                 FP.dblUsedDiameter = FP.PipeSize
             Else
-                'Use the given pipe size
+                'Use the given pipe size, and its own full-flow capacity
                 FP.dblUsedDiameter = FP.GivPipeDia
+                Qfull = 0.463 * ((FP.dblUsedDiameter / 12.0) ^ (8.0 / 3.0)) * (FP.Slope ^ 0.5) / FP.ManningsN
             End If
 
             'look up pipe capacity and pipe velocity in useful charts.
@@ -1752,8 +1755,8 @@ GotOutOfThisMess:
 
         ' At 43.5 percent: 96 + (97 - 96) × 0.5 = 96.5, and for the wave 130 + (131 - 130) × 0.5 =
         ' 130.5.
-        PercV = (PercVup - PercVdown) / (Math.Ceiling(PercQavg) - Math.Floor(PercQavg)) * (PercQavg - Math.Floor(PercQavg)) + PercVdown
-        PercVwave = (PercVwaveup - PercVwavedown) / (Math.Ceiling(PercQavg) - Math.Floor(PercQavg)) * (PercQavg - Math.Floor(PercQavg)) + PercVwavedown
+        PercV = (PercVup - PercVdown) * (PercQavg - Math.Floor(PercQavg)) + PercVdown
+        PercVwave = (PercVwaveup - PercVwavedown) * (PercQavg - Math.Floor(PercQavg)) + PercVwavedown
 
         Return PercV And PercVwave
 
@@ -1886,7 +1889,7 @@ GotOutOfThisMess:
 #Region "Writing the output file"
     ''' <summary>
     ''' Writes the printable report beside the input with the extension replaced by .out, so tc.dat
-    ''' becomes tc.out; a name with no dot gets .out appended.
+    ''' becomes tc.out; a file name with no dot gets .out appended.
     ''' </summary>
     Public Sub WriteFile(ByVal Filename As String)
         Dim Watershed, Area, FlowPath, index As Integer
@@ -1904,7 +1907,7 @@ GotOutOfThisMess:
 
         'Open output file
         index = Filename.LastIndexOf(".")
-        If index <> -1 Then
+        If index > Filename.LastIndexOfAny({"\"c, "/"c}) Then
             Filename = Left(Filename, index)
         End If
         Filename &= ".out"

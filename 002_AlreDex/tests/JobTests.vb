@@ -29,6 +29,33 @@ Public Class JobTests
         f.ContextMenu1.MenuItems.Cast(Of MenuItem)().Single(Function(mi) mi.Text = strCaption).PerformClick()
     End Sub
 
+    ' A timer answers the next modal dialog: it presses the button with the caption, or closes the
+    ' dialog, which a file dialog reports as Cancel, when strButton is Nothing.
+    Private Sub AnswerDialog(f As Form1, strButton As String)
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 tmr.Stop()
+                                 Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().Last(Function(frm) frm IsNot f)
+                                 If strButton Is Nothing Then
+                                     frmDialog.Close()
+                                 Else
+                                     AllControls(frmDialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = strButton).PerformClick()
+                                 End If
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    ' Picks File > Open. The dialog starts in the folder of OpenFileDialog1.FileName with that name
+    ' filled in.
+    Private Sub OpenFromMenu(f As Form1, blnCancel As Boolean)
+        AnswerDialog(f, If(blnCancel, Nothing, "Open"))
+        f.MenuItemOpen.PerformClick()
+    End Sub
+
+    Private Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(AllControls(child)))
+    End Function
+
     ' One watershed, sub-area and 600 ft overland path of 5 acres dropping 30 ft, built from the tree menu.
     Private Function FormWithOnePath() As Form1
         Dim f As Form1 = NewForm()
@@ -77,6 +104,16 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub DeletingTheLastNodeLeavesNothingSelected()
+        Dim f As Form1 = FormWithOnePath()
+        AnswerDialog(f, "Yes")
+        PickFromTreeMenu(f, f.TreeView1.Nodes(0).Nodes(0).Nodes(0), "Delete Flow Path 'FlowPath'")
+        Assert.Equal(0, TcEngine.Watersheds(0).Areas(0).NumPaths)
+        Assert.Equal("Flow Path Data (none selected)", f.gbFlowPath.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub SavedFileOpensWithSameTreeAndValues()
         Dim f As Form1 = FormWithOnePath()
         f.txtEngineer.Text = "R. Hydro"
@@ -86,18 +123,30 @@ Public Class JobTests
 
         f = NewForm()
         f.OpenFileDialog1.FileName = strDir & "trip.vtc"
-        ' The Open handler always shows the file dialog; a timer cancels it, which keeps the name.
-        Dim tmr As New Timer With {.Interval = 300}
-        AddHandler tmr.Tick, Sub()
-                                 tmr.Stop()
-                                 Application.OpenForms.Cast(Of Form)().Last(Function(frm) frm IsNot f).Close()
-                             End Sub
-        tmr.Start()
-        f.MenuItemOpen.PerformClick()
+        OpenFromMenu(f, False)
         Assert.Equal("R. Hydro", f.txtEngineer.Text)
         Assert.Equal(Date.Today, TcEngine.Today.Date)
         Assert.Equal("FlowPath", f.TreeView1.Nodes(0).Nodes(0).Nodes(0).Text)
         Assert.Equal(600, TcEngine.Watersheds(0).Areas(0).Paths(0).Length)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub OpenCancelKeepsProjectAndOpenClearsSelection()
+        Dim f As Form1 = FormWithOnePath()
+        f.SaveFileDialog1.FileName = strDir & "keep.vtc"
+        f.MenuItemSave.PerformClick()
+        f.OpenFileDialog1.FileName = strDir & "keep.vtc"
+        OpenFromMenu(f, False)
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(0).Nodes(0)
+        f.txtEngineer.Text = "Edited"
+        OpenFromMenu(f, True)
+        Assert.Equal("Edited", TcEngine.EngineerName)
+        ' The opened project has nothing selected, so the watershed box renames nothing.
+        OpenFromMenu(f, False)
+        Assert.Equal("Flow Path Data (none selected)", f.gbFlowPath.Text)
+        f.txtWatershed.Text = "Renamed"
+        Assert.Equal("Watershed", TcEngine.Watersheds(0).WatershedName)
         f.Close()
     End Sub
 
