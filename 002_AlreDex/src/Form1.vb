@@ -909,12 +909,7 @@ Public Class Form1
                 TreeView1.Nodes.Clear()
                 ' Nothing is selected in the loaded project, so no edit reaches it by the old
                 ' indexes.
-                ws = -1
-                sa = -1
-                fp = -1
-                UpdateSubAreaGrid()
-                UpdateFlowPathGrid()
-                txtWatershed.Enabled = False
+                ClearSelection()
                 MenuItemSave.Enabled = True
                 MenuItemSaveAs.Enabled = True
 
@@ -1129,14 +1124,20 @@ Public Class Form1
 
         ' A delete that leaves no node selected raises no AfterSelect under Mono, so the grids
         ' and the watershed box are cleared here rather than left on the deleted record.
-        If txt.StartsWith("Delete") And TreeView1.SelectedNode Is Nothing Then
-            ws = -1
-            sa = -1
-            fp = -1
-            UpdateSubAreaGrid()
-            UpdateFlowPathGrid()
-            txtWatershed.Enabled = False
-        End If
+        If txt.StartsWith("Delete") And TreeView1.SelectedNode Is Nothing Then ClearSelection()
+    End Sub
+
+    ''' <summary>
+    ''' Leaves no watershed, sub-area or flow path selected, with both grids and the watershed box
+    ''' showing none.
+    ''' </summary>
+    Private Sub ClearSelection()
+        ws = -1
+        sa = -1
+        fp = -1
+        UpdateSubAreaGrid()
+        UpdateFlowPathGrid()
+        txtWatershed.Enabled = False
     End Sub
 
 
