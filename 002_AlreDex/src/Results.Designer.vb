@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 Partial Public Class Results
     Inherits System.Windows.Forms.Form
 

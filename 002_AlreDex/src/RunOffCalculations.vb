@@ -1,4 +1,3 @@
-Imports System.Math
 Class SoilData
     Public SoilID As Integer    'Soil ID
     ''' <summary>

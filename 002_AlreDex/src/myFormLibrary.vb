@@ -1,6 +1,3 @@
-Imports System.Drawing.Printing
-Imports System.Windows.Forms.TreeNode
-
 Class myFormLibrary
     ''' <summary>
     ''' Shared, so one reference per app domain; Nothing until assigned.
