@@ -2043,130 +2043,130 @@ GotOutOfThisMess:
 
     End Sub
 
-    Public Sub WriteSubAreaData(ByRef sr As System.IO.StreamWriter, ByRef sa As SubArea)
+    Public Sub WriteSubAreaData(ByRef sw As System.IO.StreamWriter, ByRef sa As SubArea)
         Dim Jibberish As String
 
         ' The second figure is Tc rounded to whole minutes.
         Jibberish = "SUB AREA TIME OF CONCENTRATION: " & FormatNumber(sa.TimeOfConc, 3) & " min. = " & FormatNumber(sa.TimeOfConc, 0) & " min."
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "------------------------------------------------------------------------"
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "SUB AREA INPUT DATA"
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "------------------------------------------------------------------------"
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Sub Area Name: " & sa.AreaName
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Total Area (ac): " & sa.TotArea
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Flood Zone: " & sa.FloodZone
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Rainfall Zone: " & sa.RainfallZone
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Storm Frequency (years): " & sa.Frequency
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Development Type: " & sa.DevType
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Soil Type: " & FormatNumber(sa.SoilType, 2)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Percent Impervious: " & sa.PercImp
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "SUB AREA OUTPUT"
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "------------------------------------------------------------------------"
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Intensity (in/hr): " & FormatNumber(sa.Intensity, 3)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "C Total: " & FormatNumber(sa.Ctot, 3)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Sum Q Segments (cfs): " & FormatNumber(sa.SumQSegment, 2)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Q Total (cfs): " & FormatNumber(sa.Qtot, 2)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Sum Percent Area (%): " & FormatNumber(sa.SumPercArea, 1)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Sum of Flow Path Travel Times (sec): " & FormatNumber(sa.SumTravelTime, 2)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Time of Concentration (min): " & FormatNumber(sa.TimeOfConc, 3)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
 
     End Sub
 
-    Public Sub WriteFlowPathData(ByRef sr As System.IO.StreamWriter, ByRef fp As FlowPath)
+    Public Sub WriteFlowPathData(ByRef sw As System.IO.StreamWriter, ByRef fp As FlowPath)
         Dim Jibberish As String
         Dim WrittenString As String
 
         Jibberish = "Flow Path Name: " & fp.PathName
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         ' TravelTime is kept in seconds and divided by 60 for the report.
         Jibberish = "FLOW PATH TRAVEL TIME (min): " & FormatNumber(fp.TravelTime / 60, 4)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Flow Type: " & fp.FlowType
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Length (ft): " & fp.Length
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Top Elevation (ft): " & fp.UpElev
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Bottom Elevation (ft): " & fp.LoElev
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Contributing Area (acres): " & fp.dblArea
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
         Jibberish = "Percent of Sub-Area (%): " & Format(fp.PercArea, "0.0")
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
 
         Select Case fp.FlowType
 
             Case "Overland"
                 Jibberish = "Overland Type: " & fp.OverlandType
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Development Type: " & fp.DevelopmentType
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Natural Channel"
                 Jibberish = "Overland Type: " & fp.OverlandType
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Street"
                 Jibberish = "Street Width (ft): " & fp.StreetWidth
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Curb Height (in): " & fp.CurbHeight
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
 
             Case "Pipe"
                 Jibberish = "Initial Pipe Diameter (in): " & fp.GivPipeDia
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Calculated Pipe Diameter (in): " & fp.PipeSize
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Used Pipe Diameter (in): " & fp.dblUsedDiameter
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Manning's N: " & fp.ManningsN
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Channel"
                 Jibberish = "Bottom Width (ft): " & fp.BottomWidth
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Side Slope (H:V): " & fp.SideSlope
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Manning's N: " & fp.ManningsN
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case Else
 
         End Select
 
         Jibberish = "Map Slope: " & FormatNumber(fp.Slope, 4)
-        sr.WriteLine(Jibberish)
+        sw.WriteLine(Jibberish)
 
         Select Case fp.FlowType
 
             Case "Overland"
                 Jibberish = "Effective Slope: " & FormatNumber(fp.SlopeEff, 4)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q for Flow Path (cfs): " & FormatNumber(fp.Qsegment, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Avg Velocity (ft/s): " & FormatNumber(fp.Vavg, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 If (fp.blnScourCheck = True) Then
                     WrittenString = "YES"
                 Else
@@ -2176,75 +2176,75 @@ GotOutOfThisMess:
                 ' checks.
                 If fp.DevelopmentType = "Undeveloped" Then
                     Jibberish = "Passed Scour Check: " & WrittenString
-                    sr.WriteLine(Jibberish)
+                    sw.WriteLine(Jibberish)
                     Jibberish = "Scour Velocity (ft/sec): " & Format(fp.dblScourVel, "0.00")
-                    sr.WriteLine(Jibberish)
+                    sw.WriteLine(Jibberish)
 
                 Else
                     Jibberish = "Passed Scour Check: N/A"
-                    sr.WriteLine(Jibberish)
+                    sw.WriteLine(Jibberish)
                 End If
             Case "Natural Channel"
                 Jibberish = "Effective Slope: " & FormatNumber(fp.SlopeEff, 4)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q for Flow Path (cfs): " & FormatNumber(fp.Qsegment, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Top (cfs): " & FormatNumber(fp.Qtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Bottom (cfs): " & FormatNumber(fp.Qbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Top (ft/s): " & FormatNumber(fp.Vtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Bottom (ft/s): " & FormatNumber(fp.Vbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Avg Velocity (ft/s): " & FormatNumber(fp.Vavg, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Wave Velocity (ft/s): " & FormatNumber(fp.Vwave, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Street"
                 Jibberish = "Q for Flow Path (cfs): " & FormatNumber(fp.Qsegment, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Top (cfs): " & FormatNumber(fp.Qtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Bottom (cfs): " & FormatNumber(fp.Qbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Top (ft/s): " & FormatNumber(fp.Vtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Bottom (ft/s): " & FormatNumber(fp.Vbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Avg Velocity (ft/s): " & FormatNumber(fp.Vavg, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Wave Velocity (ft/s): " & FormatNumber(fp.Vwave, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Pipe"
                 Jibberish = "Q for Flow Path (cfs): " & FormatNumber(fp.Qsegment, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Top (cfs): " & FormatNumber(fp.Qtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Bottom (cfs): " & FormatNumber(fp.Qbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Avg Velocity (ft/s): " & FormatNumber(fp.Vavg, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Wave Velocity (ft/s): " & FormatNumber(fp.Vwave, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case "Channel"
                 Jibberish = "Q for Flow Path (cfs): " & FormatNumber(fp.Qsegment, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Top (cfs): " & FormatNumber(fp.Qtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Q Bottom (cfs): " & FormatNumber(fp.Qbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Top (ft/s): " & FormatNumber(fp.Vtop, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Velocity Bottom (ft/s): " & FormatNumber(fp.Vbottom, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Avg Velocity (ft/s): " & FormatNumber(fp.Vavg, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
                 Jibberish = "Wave Velocity (ft/s): " & FormatNumber(fp.Vwave, 2)
-                sr.WriteLine(Jibberish)
+                sw.WriteLine(Jibberish)
 
             Case Else
 
