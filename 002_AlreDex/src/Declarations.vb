@@ -244,8 +244,8 @@ Friend Class SubArea
 
             Case "Flood Zone"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
-                    e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> Chr(27) Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And _
+                    e.KeyChar <> ChrW(Keys.Escape) Then
                     ValidateKeyPress = True
                 End If
 
@@ -258,8 +258,8 @@ Friend Class SubArea
             Case "Soil Type"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "." And _
-                    e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> Chr(27) Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And _
+                    e.KeyChar <> ChrW(Keys.Escape) Then
                     ValidateKeyPress = True
                 End If
 
@@ -269,8 +269,8 @@ Friend Class SubArea
 
             Case "% Impervious"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
-                    e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> Chr(27) Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And _
+                    e.KeyChar <> ChrW(Keys.Escape) Then
                     ValidateKeyPress = True
                 End If
 
@@ -286,8 +286,8 @@ Friend Class SubArea
             Case "Sub-area Area"
                 If (e.KeyChar < "0" Or e.KeyChar > "9") And _
                     e.KeyChar <> "." And _
-                    e.KeyChar <> "DEL" And e.KeyChar <> Chr(8) And _
-                    e.KeyChar <> Chr(27) Then
+                    e.KeyChar <> "DEL" And e.KeyChar <> ChrW(Keys.Back) And _
+                    e.KeyChar <> ChrW(Keys.Escape) Then
                     ValidateKeyPress = True
                 End If
 
