@@ -36,12 +36,12 @@ Partial Public Class Results
 
             ' The first line goes in before the loop, so an empty file leaves the box holding a
             ' single line break.
-            ResultsBox.Text = sLine & Chr(13) & Chr(10)
+            ResultsBox.Text = sLine & vbCrLf
 
             While sLine IsNot Nothing
                 sLine = sReader.ReadLine
                 If sLine IsNot Nothing Then
-                    ResultsBox.Text = ResultsBox.Text & sLine & Chr(13) & Chr(10)
+                    ResultsBox.Text = ResultsBox.Text & sLine & vbCrLf
                 End If
             End While
 

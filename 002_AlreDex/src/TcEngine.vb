@@ -1900,7 +1900,7 @@ GotOutOfThisMess:
         Dim storefreq As Integer
         Dim ProgVer As ProgramVersion = New ProgramVersion()
 
-        Dim pagebreak As String = Chr(12)
+        Dim pagebreak As String = vbFormFeed
         Watershed = 0
         Area = 0
         FlowPath = 0
