@@ -397,8 +397,7 @@ Public Class Form1
         Me.dataTableSA = New System.Data.DataTable("SubArea")
 
         For i = 0 To 2
-            Dim colName As String = arrstrSubArea(i)
-            dataColumn = New System.Data.DataColumn(colName)
+            dataColumn = New System.Data.DataColumn(arrstrSubArea(i))
             dataColumn.DataType = System.Type.GetType("System.String")
             dataColumn.DefaultValue = ""
             dataTableSA.Columns.Add(dataColumn)
@@ -550,8 +549,7 @@ Public Class Form1
         Me.dataTableFP = New System.Data.DataTable("FlowPath")
 
         For i = 0 To 2
-            Dim colName As String = arrstrFlowPath(i)
-            dataColumn = New System.Data.DataColumn(colName)
+            dataColumn = New System.Data.DataColumn(arrstrFlowPath(i))
             dataColumn.DataType = System.Type.GetType("System.String")
             dataColumn.DefaultValue = ""
             dataTableFP.Columns.Add(dataColumn)
