@@ -598,7 +598,6 @@ GotOutOfThisMess:
                         ' Closes the file before the early exit; the Finally then closes it again.
                         Call FileClose(FileNum)
                         ReadFile = False
-                        ReadFile = False
                         Exit Function
 
                 End Select
