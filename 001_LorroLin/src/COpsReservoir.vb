@@ -96,7 +96,6 @@ Public Class COpsReservoir
         Dim pResult As CHydrograph
 
         Dim dblHtNew As Double
-        Dim dblHtOld As Double
         Dim dblPeakInflow As Double
         Dim dblAveInflow As Double
         Dim dblStor As Double
@@ -556,7 +555,6 @@ nextstep:
     ''' </summary>
     Public Function CreateSSDOutput(ByRef intLines As Integer) As String
 
-        Dim strTemp As String
         Dim pUtil As New CUtils
         Dim strEOL As String
         Dim strOut As String
@@ -689,7 +687,6 @@ nextstep:
         ' Despite the name, this holds the storage volume at the maximum elevation, looked up from
         ' the curve by stage.
         Dim dblEndStage As Double = pRes.GetVValueFromY(pResults.dblMaxElev)
-        Dim intPeakeaks As Long
         Dim dblDif As Double
 
         'Calculate difference between end stage & spill stage
