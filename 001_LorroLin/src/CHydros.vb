@@ -2,7 +2,6 @@ Public Class CHydros
     Inherits CCurveSet
 
     Public Sub AddHydro(pHydrograph As CHydrograph)
-        Dim intIndex As Integer
         Dim curH As CHydrograph
         Dim newH As CHydrograph
 
@@ -26,7 +25,6 @@ Public Class CHydros
     End Function
 
     Public Sub AddHydroBank(pHydrograph As CHydrograph)
-        Dim intIndex As Integer
         Dim curH As CHydrograph
         Dim newH As CHydrograph
 
@@ -51,7 +49,7 @@ Public Class CHydros
     Public Function LoadCSVHydrographs(strImpHydroFile As String) As CErrorList
         Dim objFileIO As CUtils
         Dim strIn As String
-        Dim strTimeVal, strFlowVal As String
+        Dim strFlowVal As String
         Dim intTimeVal As Integer
         Dim dblFlowVal As Double
         Dim intEndSearch As Integer
