@@ -155,7 +155,6 @@ Public Class COpsSubarea
     End Sub
     '
     Public Function Validate(ByVal blnOverride As Boolean, ByVal strFirstLast As String) As Boolean
-        Dim pError As CError
         Dim blnTemp As Boolean
         '
         pErrors.Clear()
@@ -241,7 +240,6 @@ Public Class COpsSubarea
         Dim pUtils As CUtils = New CUtils
         '
         Dim pRainCurve As CRainCurve
-        Dim strCurve As String
         Dim strRet As String
         Dim strReturn As String = vbCrLf
         '
