@@ -257,7 +257,7 @@ PassOne:            Print(1, strCode)
                             lngJct = CInt(strQNode)
                         ElseIf IsNumeric(strOut.Substring(11, 4).Trim) = True Then
                             'store this as an additional Q line
-                            pProj.AddHydrogrpah(lngJct, strQLabel, strOut, "")
+                            pProj.AddHydrograph(lngJct, strQLabel, strOut, "")
                         End If
                     End If
                 End While
@@ -281,7 +281,7 @@ PassOne:            Print(1, strCode)
                             lngJct = CInt(strQNode)
                         ElseIf IsNumeric(strOut.Substring(26, 4).Trim) = True Then
                             'store this as an additional Q line
-                            pProj.AddHydrogrpah(lngJct, strQLabel, strOut, "")
+                            pProj.AddHydrograph(lngJct, strQLabel, strOut, "")
                         End If
                     End If
                 End While
@@ -303,7 +303,7 @@ PassOne:            Print(1, strCode)
                             strQNode = strOut.Substring(51, 2).Trim
                         ElseIf IsNumeric(strOut.Substring(26, 4).Trim) = True Then
                             'store this as an additional Q line
-                            pProj.AddHydrogrpah(lngJct, strQLabel, strOut, strQNode)
+                            pProj.AddHydrograph(lngJct, strQLabel, strOut, strQNode)
                         End If
                     End If
                 End While

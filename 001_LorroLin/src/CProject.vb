@@ -515,7 +515,7 @@ Public Class CProject
     ''' (and its reservoir's results), RESERVOIR, ADJUST and FATTENED into its reservoir's results.
     ''' The curves are named by id and bank, as View Hydrographs lists and exports them.
     ''' </summary>
-    Public Sub AddHydrogrpah(ByVal lngJct As Long, ByVal strLabel As String, ByVal strLine As String, ByVal strBank As String)
+    Public Sub AddHydrograph(ByVal lngJct As Long, ByVal strLabel As String, ByVal strLine As String, ByVal strBank As String)
         Dim pSub As COpsSubarea
         For Each pSub In arrData
             If pSub.intId = lngJct Then
