@@ -217,7 +217,7 @@ Public Class CHydrograph : Inherits CCurve : Implements IComparable
     ''' CSV uses the stored peak and volume, which are only current after FindPeak and
     ''' CalculateVolume. The card format recomputes them through Standardize.
     ''' </summary>
-    Public Function CreatOutput(eType As OutputType) As String
+    Public Function CreateOutput(eType As OutputType) As String
         Dim strOut As String
         Dim strLine As String
         Dim strLine1 As String, strLine2 As String
@@ -311,7 +311,7 @@ Public Class CHydrograph : Inherits CCurve : Implements IComparable
                 Next
         End Select
 
-        CreatOutput = strOut
+        CreateOutput = strOut
     End Function
 
     Public Overrides Function ToString() As String

@@ -393,7 +393,7 @@ Public Class CHydros
             ' checks when reading.
             For intIndex = 0 To arrCurves.Count - 1
                 pHold = CType(arrCurves(CInt(intIndex)), CHydrograph)
-                strBank = pHold.CreatOutput(CHydrograph.OutputType.GalreRix3)
+                strBank = pHold.CreateOutput(CHydrograph.OutputType.GalreRix3)
                 Print(intFileNo, strBank)
             Next intIndex
         Catch ex As Exception

@@ -575,7 +575,7 @@ Public Class CProject
             PrintLine(1, pSub.CreateHeader(intJobNum))
             If pSub.intOps = 4 Then
                 pHydro = pHydros.LinkHydrograph(pSub.strHydro, pSub.intId, pSub.strHydroBank, pSub.intArea, intJobNum)
-                If pHydro IsNot Nothing Then Print(1, pHydro.CreatOutput(CHydrograph.OutputType.GalreRix2Card))
+                If pHydro IsNot Nothing Then Print(1, pHydro.CreateOutput(CHydrograph.OutputType.GalreRix2Card))
             End If
             strCards = pSub.CreateCard(intJobNum, strFL, pRainCurves, blnOverride)
             Print(1, strCards)

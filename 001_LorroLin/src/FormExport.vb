@@ -214,7 +214,7 @@ Public Class FormExport
 					pHydro.strName = txtName.Text
 					
 					If SelFormat.strKey = "GalreRix2.6" Then
-						strInput = pHydro.CreatOutput(CHydrograph.OutputType.GalreRix3)
+						strInput = pHydro.CreateOutput(CHydrograph.OutputType.GalreRix3)
 						If Not chkAppend.Checked Then
 							' Only a new file gets the header line, so an appended file keeps the
 							' single header it already has.
@@ -225,17 +225,17 @@ Public Class FormExport
 						' the output text ends with one.
 						Print(1, strInput)
 					ElseIf SelFormat.strKey = "GalreRix2" Then 
-						strInput = pHydro.CreatOutput(CHydrograph.OutputType.GalreRix2Card)
+						strInput = pHydro.CreateOutput(CHydrograph.OutputType.GalreRix2Card)
 						Print(1, strInput)
 					ElseIf SelFormat.strKey = "CSV" Then 
-						strInput = pHydro.CreatOutput(CHydrograph.OutputType.CSV)
+						strInput = pHydro.CreateOutput(CHydrograph.OutputType.CSV)
 						Print(1, strInput)
 					End If
 					
 				ElseIf TypeOf pHydroOut Is CReservoirResultsCurve And chkAll.Enabled And chkAll.Checked Then
 					' All Hydrographs, enabled for CSV alone, writes every series in the list under its own name.
 					For Each strType In cmbHydros.Items
-						Print(1, CType(pHydroOut, CReservoirResultsCurve).CreateHydrograph(strType).CreatOutput(CHydrograph.OutputType.CSV))
+						Print(1, CType(pHydroOut, CReservoirResultsCurve).CreateHydrograph(strType).CreateOutput(CHydrograph.OutputType.CSV))
 					Next
 				ElseIf TypeOf pHydroOut Is CReservoirResultsCurve Then 
 					strType = cmbHydros.SelectedItem
@@ -247,16 +247,16 @@ Public Class FormExport
 						pHydro.strName = txtName.Text
 						
 						If SelFormat.strKey = "GalreRix2.6" Then
-							strInput = pHydro.CreatOutput(CHydrograph.OutputType.GalreRix3)
+							strInput = pHydro.CreateOutput(CHydrograph.OutputType.GalreRix3)
 							If Not chkAppend.Checked Then
 								strInput = "PROGRAM GALRERIX2.5HYDRO" & ControlChars.CrLf & strInput
 							End If
 							Print(1, strInput)
 						ElseIf SelFormat.strKey = "GalreRix2" Then 
-							strInput = pHydro.CreatOutput(CHydrograph.OutputType.GalreRix2Card)
+							strInput = pHydro.CreateOutput(CHydrograph.OutputType.GalreRix2Card)
 							Print(1, strInput)
 						ElseIf SelFormat.strKey = "CSV" Then 
-							strInput = pHydro.CreatOutput(CHydrograph.OutputType.CSV)
+							strInput = pHydro.CreateOutput(CHydrograph.OutputType.CSV)
 							Print(1, strInput)
 						End If
 					End If
