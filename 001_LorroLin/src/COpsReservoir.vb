@@ -684,23 +684,22 @@ nextstep:
             strOut = strOut & strTemp & strEOL
         End If
 
-        ' Despite the name, this holds the storage volume at the maximum elevation, looked up from
-        ' the curve by stage.
-        Dim dblEndStage As Double = pRes.GetVValueFromY(pResults.dblMaxElev)
+        ' The storage volume at the maximum elevation, looked up from the curve by stage.
+        Dim dblEndVol As Double = pRes.GetVValueFromY(pResults.dblMaxElev)
         Dim dblDif As Double
 
         'Calculate difference between end stage & spill stage
-        Dim dblSpillStage As Double = pRes.GetVValueFromY(dblSpillway)
+        Dim dblSpillVol As Double = pRes.GetVValueFromY(dblSpillway)
         ' Positive means there was storage left below the spillway at the peak.
-        dblDif = dblSpillStage - dblEndStage
+        dblDif = dblSpillVol - dblEndVol
 
         If blnReservoir = True And pRes.arrPoints.Count > 0 Then
             strTemp = "            *      RESERVOIR INFLOW:    PEAK (cfs): " & pUtil.FillString(Format$(pResults.dblInResPeak, "0.00"), 9, False) & " @ " & pResults.intInResTime & "  VOLUME (acre-ft): " & pUtil.FillString(Format$(pResults.dblInResVol, "0.00"), 9, False) & "      *"
             strOut = strOut & strTemp & strEOL
-            strTemp = "            *      MAXIMUM ELEVATION:   STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev, "0.00"), 9, False) & " @ " & pUtil.FillString(pResults.intMaxElevTime, 4, False) & "  VOLUME (acre-ft): " & pUtil.FillString(Format$(dblEndStage, "0.00"), 9, False) & "      *"
+            strTemp = "            *      MAXIMUM ELEVATION:   STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev, "0.00"), 9, False) & " @ " & pUtil.FillString(pResults.intMaxElevTime, 4, False) & "  VOLUME (acre-ft): " & pUtil.FillString(Format$(dblEndVol, "0.00"), 9, False) & "      *"
             strOut = strOut & strTemp & strEOL
 
-            strTemp = "            *      EMERGENCY SPILLWAY:   ELEV (ft): " & pUtil.FillString(Format$(dblSpillway, "0.00"), 9, False) & "         VOLUME (acre-ft): " & pUtil.FillString(Format$(dblSpillStage, "0.00"), 9, False) & "      *"
+            strTemp = "            *      EMERGENCY SPILLWAY:   ELEV (ft): " & pUtil.FillString(Format$(dblSpillway, "0.00"), 9, False) & "         VOLUME (acre-ft): " & pUtil.FillString(Format$(dblSpillVol, "0.00"), 9, False) & "      *"
             strOut = strOut & strTemp & strEOL
 
             ' The "+0.00" format shows the sign when the peak rose above the spillway.
@@ -717,30 +716,30 @@ nextstep:
 
                 ' For example, with 200 ac-ft at the spillway and 150 at the peak, the remaining
                 ' share is 50/200, or 25.0%.
-                strTemp = "            *          NO SPILL EXPECTED.       PERCNT OF VOLUME REMAINING TO SPILLWAY:    " & pUtil.FillString(Format$(dblDif / dblSpillStage * 100, "0.0"), 5, False) & "%      *"
+                strTemp = "            *          NO SPILL EXPECTED.       PERCNT OF VOLUME REMAINING TO SPILLWAY:    " & pUtil.FillString(Format$(dblDif / dblSpillVol * 100, "0.0"), 5, False) & "%      *"
                 strOut = strOut & strTemp & strEOL
 
             End If
 
             'Calculate difference between end stage & freeboard
-            Dim dblFreeboardStage As Double = pRes.GetVValueFromY(dblFreeboard)
-            dblDif = dblFreeboardStage - dblEndStage
+            Dim dblFreeboardVol As Double = pRes.GetVValueFromY(dblFreeboard)
+            dblDif = dblFreeboardVol - dblEndVol
 
-            strTemp = "            *      TOP OF DAM:           ELEV (ft): " & pUtil.FillString(Format$(dblFreeboard, "0.00"), 9, False) & "         VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardStage, "0.00"), 8, False) & "      *"
+            strTemp = "            *      TOP OF DAM:           ELEV (ft): " & pUtil.FillString(Format$(dblFreeboard, "0.00"), 9, False) & "         VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardVol, "0.00"), 8, False) & "      *"
             strOut = strOut & strTemp & strEOL
 
             ' Negative means the peak storage went above the storage at the top of the dam.
             If dblDif < 0 Then
-                strTemp = "            *          DIFFERENCE    IN STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev - dblFreeboard, "+0.00"), 9, False) & "      IN VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardStage - dblEndStage, "0.00"), 8, False) & "      *"
+                strTemp = "            *          DIFFERENCE    IN STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev - dblFreeboard, "+0.00"), 9, False) & "      IN VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardVol - dblEndVol, "0.00"), 8, False) & "      *"
                 strOut = strOut & strTemp & strEOL
 
                 strTemp = "            *          STAGE HAS EXCEEDED THE TOP OF THE DAM.                                          *"
                 strOut = strOut & strTemp & strEOL
             Else
-                strTemp = "            *          DIFFERENCE    IN STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev - dblFreeboard, "0.00"), 9, False) & "      IN VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardStage - dblEndStage, "0.00"), 8, False) & "      *"
+                strTemp = "            *          DIFFERENCE    IN STAGE (ft): " & pUtil.FillString(Format$(pResults.dblMaxElev - dblFreeboard, "0.00"), 9, False) & "      IN VOLUME (acre-ft):  " & pUtil.FillString(Format$(dblFreeboardVol - dblEndVol, "0.00"), 8, False) & "      *"
                 strOut = strOut & strTemp & strEOL
 
-                strTemp = "            *          NO OVERTOP EXPECTED.   PERCNT OF VOLUME REMAINING TO TOP OF DAM:    " & pUtil.FillString(Format$(dblDif / dblFreeboardStage * 100, "0.0"), 5, False) & "%      *"
+                strTemp = "            *          NO OVERTOP EXPECTED.   PERCNT OF VOLUME REMAINING TO TOP OF DAM:    " & pUtil.FillString(Format$(dblDif / dblFreeboardVol * 100, "0.0"), 5, False) & "%      *"
                 strOut = strOut & strTemp & strEOL
             End If
 
