@@ -116,18 +116,18 @@ Public Class CUtils
     End Function
     Public Function GetTimeString(ByVal intTime As Long) As String 'intTime์„ ๊ธฐ์ค€์œผ๋กœ "D ์ผ "+ ":"๊ตฌ๋ถ„ 'hh:mm'๋ฌธ์ž์—ด ๋ฐ˜ํ™˜
         'returns time in min into 'days hh:mm' format.
-        Dim dblDay As Integer
-        Dim dblMin As Long
-        Dim dblHour As Integer
-        Dim dblMin2 As Integer
+        Dim intDay As Integer
+        Dim intMin As Long
+        Dim intHour As Integer
+        Dim intMin2 As Integer
         ' E.g. 1530 minutes gives day index 1 and 90 minutes, i.e. "D2 01:30".
-        dblDay = Int(intTime / 1440)
-        dblMin = intTime - (dblDay * 1440)
-        dblHour = Int(dblMin / 60)
-        dblMin2 = dblMin - (dblHour * 60)
+        intDay = Int(intTime / 1440)
+        intMin = intTime - (intDay * 1440)
+        intHour = Int(intMin / 60)
+        intMin2 = intMin - (intHour * 60)
         ' Days are shown 1-based.
-        dblDay = dblDay + 1
-        GetTimeString = "D" & dblDay.ToString & " " & Format(dblHour, "00") & ":" & Format(dblMin2, "00")
+        intDay = intDay + 1
+        GetTimeString = "D" & intDay.ToString & " " & Format(intHour, "00") & ":" & Format(intMin2, "00")
     End Function
     Public Function ReplaceBlank(ByVal strData As String, Optional ByVal strChar As String = "0") As String '์ฒซ ๋ฌธ์ž ์ œ์™ธ ๋ชจ๋“  ๊ณต๋ฐฑ์„ strChar๋กœ ๋ณ€ํ™˜ ํ•จ์ˆ˜
         'this funciton replaces blanks (spaces) with zeros
