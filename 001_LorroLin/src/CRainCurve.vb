@@ -35,7 +35,7 @@ Public Class CRainCurve
     ''' </summary>
     Public Function GetIntensity(ByVal dblRain As Double, ByVal intTime As Long, ByVal intTc As Short) As Double 'Get Intesity rate
         'Run procedure over Time Time-Tc and convert to CFS
-        Dim intTime2 As Double
+        Dim intTime2 As Long
         Dim dblY As Double
         Dim dblY2 As Double
         intTime2 = intTime - intTc

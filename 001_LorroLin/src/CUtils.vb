@@ -51,7 +51,7 @@ Public Class CUtils
     End Function
     Public Function RemoveExt(ByVal strFile As String) As String 'ํŒŒ์ผ๋ช…์—์„œ ํ™•์žฅ์ž ์ œ์™ธ ํ•จ์ˆ˜
         'remove file extension
-        Dim intPos As String
+        Dim intPos As Long
         If strFile.Length = 0 Then
             RemoveExt = strFile
             Exit Function
@@ -198,7 +198,7 @@ Public Class CUtils
     ''' </summary>
     Public Function GetExt(ByVal strFile As String) As String '๋ฌธ์ž์—ด์ด "."๋งˆ์ง€๋ง‰์ค„์ด๋ฉด "", ์นด๋“œํ˜•์‹์ด๋ฉด "FLD", "CRV"๋ฌธ์ž์—ด intIndex ๋ฐ˜ํ™˜
         'Return the 3-character file extension
-        Dim intPos As String
+        Dim intPos As Long
         If strFile.Length = 0 Then
             GetExt = strFile
             Exit Function
