@@ -20,7 +20,7 @@ Public Class CVCRat2Reservoir
     Public Sub Decode(ByVal strData As String)
 
         Dim u As New CUtils
-        Dim sngTst As Double
+        Dim dblTst As Double
         Dim lngTst As Long
         Dim strTest As String
         Dim i As Int16
@@ -36,27 +36,27 @@ Public Class CVCRat2Reservoir
             Case "111"
                 strTest = strData.Substring(3, 8)
                 strTest = u.ReplaceBlank(strTest, "0")
-                sngTst = CDbl(strTest)
+                dblTst = CDbl(strTest)
 
                 ' Zero or negative values leave the member unchanged. The same holds for the other
                 ' 111 fields below.
-                If sngTst > 0 Then dblSpillway = sngTst
+                If dblTst > 0 Then dblSpillway = dblTst
 
                 strTest = strData.Substring(11, 11)
                 strTest = u.ReplaceBlank(strTest, "0")
-                sngTst = CDbl(strTest)
+                dblTst = CDbl(strTest)
 
-                If sngTst = 1 Then
+                If dblTst = 1 Then
                     dblReduction = 1
-                ElseIf sngTst > 0 Then
-                    dblReduction = sngTst
+                ElseIf dblTst > 0 Then
+                    dblReduction = dblTst
                 End If
 
                 strTest = strData.Substring(22, 8)
                 strTest = u.ReplaceBlank(strTest, "0")
-                sngTst = CDbl(strTest)
+                dblTst = CDbl(strTest)
 
-                If sngTst > 0 Then dblFatten = sngTst
+                If dblTst > 0 Then dblFatten = dblTst
 
                 strTest = strData.Substring(30, 8)
                 strTest = u.ReplaceBlank(strTest, "0")
@@ -72,8 +72,8 @@ Public Class CVCRat2Reservoir
                     strTest = strData.Substring(i * 8 + 3, 8)
                     If strTest.Trim.Length > 0 Then
                         strTest = u.ReplaceBlank(strTest, "0")
-                        sngTst = CDbl(strTest)
-                        arrStage.Add(sngTst)
+                        dblTst = CDbl(strTest)
+                        arrStage.Add(dblTst)
                     End If
                 Next i
 
@@ -83,8 +83,8 @@ Public Class CVCRat2Reservoir
                     strTest = strData.Substring(i * 8 + 3, 8)
                     If strTest.Trim.Length > 0 Then
                         strTest = u.ReplaceBlank(strTest, "0")
-                        sngTst = CDbl(strTest)
-                        arrStorage.Add(sngTst)
+                        dblTst = CDbl(strTest)
+                        arrStorage.Add(dblTst)
                     End If
                 Next i
 
@@ -94,8 +94,8 @@ Public Class CVCRat2Reservoir
                     strTest = strData.Substring(i * 8 + 3, 8)
                     If strTest.Trim.Length > 0 Then
                         strTest = u.ReplaceBlank(strTest, "0")
-                        sngTst = CDbl(strTest)
-                        arrFlow.Add(sngTst)
+                        dblTst = CDbl(strTest)
+                        arrFlow.Add(dblTst)
                     End If
                 Next i
 
