@@ -159,7 +159,7 @@ Public Class CVCRat2Location
         Catch ex As Exception
             ' The key is the subarea number plus both bank codes. If the subarea did not parse,
             ' that number holds its earlier value.
-            perrors.AddError(ERROR_TYPE.FATAL, 357, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Unknown 006 Decode Error: " & ex.Message)
+            pErrors.AddError(ERROR_TYPE.FATAL, 357, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Unknown 006 Decode Error: " & ex.Message)
         End Try
 
     End Sub
@@ -184,16 +184,16 @@ Public Class CVCRat2Location
             ' Codes 97, 98 and 99 must carry A, B and C. A wrong letter is replaced with a
             ' warning, and T01 becomes K50.
             If intTemp = 97 And strTemp <> "A" Then     'Verify if match
-                perrors.AddError(ERROR_TYPE.WARNING, 358, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to A97.")
+                pErrors.AddError(ERROR_TYPE.WARNING, 358, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to A97.")
                 strTemp = "A"
             ElseIf intTemp = 98 And strTemp <> "B" Then
-                perrors.AddError(ERROR_TYPE.WARNING, 359, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to B98.")
+                pErrors.AddError(ERROR_TYPE.WARNING, 359, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to B98.")
                 strTemp = "B"
             ElseIf intTemp = 99 And strTemp <> "C" Then
-                perrors.AddError(ERROR_TYPE.WARNING, 360, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to C99.")
+                pErrors.AddError(ERROR_TYPE.WARNING, 360, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "Storm: " & strStorm & " is not a valid GalreRix 2.2 Storm.  Remapping storm to C99.")
                 strTemp = "C"
             ElseIf intTemp = 1 And strTemp = "T" Then
-                perrors.AddError(ERROR_TYPE.WARNING, 361, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "T01 Storm is not supported in GalreRix 2.5.  Remapping storm to K50.")
+                pErrors.AddError(ERROR_TYPE.WARNING, 361, "IMPORT 006", CStr(intSubarea) & strBank & strBank2, "T01 Storm is not supported in GalreRix 2.5.  Remapping storm to K50.")
                 strTemp = "K"
                 intTemp = 50
             End If
