@@ -657,7 +657,7 @@ Public Class COpsSubarea
                 Case 0
                     'If doing a subarea then fill the soils and the MASS
                     'Get it
-                    Dim strIntensity As Object
+                    Dim strIntensity As String
                     ' RAIN1 to RAIN4 print as letters A to D. Any other mass name prints as is,
                     ' followed by the storm, e.g. "RAIN2" with storm 25 gives "B25".
                     Select Case strMass
