@@ -90,7 +90,7 @@ Public Class CVCRat2HydroHeader
             If strData.Length > 23 Then 'Must have at least name and id
                 If strData.Substring(0, 3) = "007" Then
                     ' A non-numeric subarea throws and is logged by the outer handler as 356.
-                    intSubarea = CInt(CInt(strData.Substring(9, 5).Trim).ToString)
+                    intSubarea = CInt(strData.Substring(9, 5).Trim)
                     strBank = strData.Substring(14, 1).Trim
                     Try
                         ' An area failure is logged on its own as critical, and the subarea and
