@@ -40,7 +40,6 @@ Public Class CError
     Public Overrides Function ToString() As String
         Dim strState As String
         Dim strName As String
-        Dim strResult As String
         Dim utils As New CUtils
         Select Case intState
             Case ERROR_TYPE.CAUTION
@@ -63,7 +62,6 @@ Public Class CError
         End If
         ' Tab-separated fields: state, owner, "Err" with the number, the location padded through
         ' FillString to 9, then the text.
-        strResult = strState & vbTab & strOwner & vbTab & "Err" & Me.intErrorNumber.ToString & vbTab & utils.FillString(strName, 9, True) & vbTab & strError
-        Return (strResult)
+        Return strState & vbTab & strOwner & vbTab & "Err" & Me.intErrorNumber.ToString & vbTab & utils.FillString(strName, 9, True) & vbTab & strError
     End Function
 End Class

@@ -129,9 +129,7 @@ Public Class CErrorList
         End If
     End Function
     Public Function GetErrorCount() As Long
-        Dim longCount As Long
-        longCount = arrErrors.Count
-        Return longCount
+        Return arrErrors.Count
     End Function
     Public Function GetMaxError() As CError.ERROR_TYPE
         Return intMaxError

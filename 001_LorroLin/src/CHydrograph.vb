@@ -315,9 +315,7 @@ Public Class CHydrograph : Inherits CCurve : Implements IComparable
     End Function
 
     Public Overrides Function ToString() As String
-        Dim strHydro As String
-        strHydro = strName & vbTab & arrPoints.Count & " Points" & vbTab & strInfo
-        ToString = strHydro
+        ToString = strName & vbTab & arrPoints.Count & " Points" & vbTab & strInfo
     End Function
 
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo

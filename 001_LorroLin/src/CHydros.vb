@@ -379,7 +379,6 @@ Public Class CHydros
 
     Public Sub SaveHydros(strFile As String)
         Dim intIndex As Long
-        Dim strBank As String
         Dim pHold As CHydrograph
 
         Const intFileNo As Integer = 2
@@ -393,8 +392,7 @@ Public Class CHydros
             ' checks when reading.
             For intIndex = 0 To arrCurves.Count - 1
                 pHold = CType(arrCurves(CInt(intIndex)), CHydrograph)
-                strBank = pHold.CreateOutput(CHydrograph.OutputType.GalreRix3)
-                Print(intFileNo, strBank)
+                Print(intFileNo, pHold.CreateOutput(CHydrograph.OutputType.GalreRix3))
             Next intIndex
         Catch ex As Exception
             ' Errors are only shown in a message box and never rethrown, so the caller cannot tell

@@ -505,16 +505,13 @@ nextstep:
 
     Public Function CreateHeader(intJob As Long) As String
         Dim strTemp As String
-        Dim strOut As String
         Dim pUtil As New CUtils
 
         strTemp = "005" & pUtil.FillString(Format(intJob, "0"), 6, False)
 
         strTemp = strTemp & pUtil.FillString(Format(intId, "000"), 5, False) & strHydroBank & " "
 
-        strOut = strTemp & "Reservoir Header place holder"
-
-        Return strOut
+        Return strTemp & "Reservoir Header place holder"
     End Function
 
     Public Function GetDetail() As String

@@ -54,11 +54,9 @@ Public Class CReservoirResultsCurve
     ''' </summary>
     Public Sub CreateAdjustedCurve(dblAdjust As Double)
         Dim i As Integer
-        Dim dblNewY As Double
         For i = 0 To arrPoints.Count - 1
             With CType(arrPoints(i), CIntPoint)
-                dblNewY = .dblU * dblAdjust
-                .dblV = dblNewY
+                .dblV = .dblU * dblAdjust
             End With
         Next
 
