@@ -206,7 +206,7 @@ Partial Public Class COpsRouting
     Public Function GetDetail() As String
         Dim strTemp, strCRLF As String
         ' Each detail ends with a line break so summaries can be concatenated.
-        strCRLF = Chr(13) & Chr(10)
+        strCRLF = vbCrLf
         GetDetail = ""
         strTemp = " Length: " & Me.intLength & " Slope: " & Format(Me.dblSlope, "0.00000")
         Select Case Me.intType

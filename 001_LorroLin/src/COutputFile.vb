@@ -60,8 +60,8 @@ Public Class COutputFile
             End If
 
             strCode = vbCrLf                    'holds the line break for output files
-            ' Chr(12) is the form feed. Each one starts a new printed page.
-            strCheck = Chr(12)                  'holds the page break for output files
+            ' Each form feed starts a new printed page.
+            strCheck = vbFormFeed               'holds the page break for output files
             intPageLines = pProj.GetPageLines()                 'get the number of lines per page from the project
             intPageWidth = pProj.GetPageWidth 'get the number of characters in a page of the output file
             strTextEditor = pProj.GetEditor         'get the text editor for opening the output file
