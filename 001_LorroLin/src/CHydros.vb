@@ -455,7 +455,7 @@ Public Class CHydros
                                     strTmp = strLine.Substring(intIndex * 13 + 6, 5)
                                     If strTmp.Trim.Length > 0 Then
                                         strTmp = objUtil.ReplaceBlank(strTmp, "0")
-                                        intTime = CInt(CLng(strTmp))
+                                        intTime = CInt(strTmp)
                                         strTmp = strLine.Substring(intIndex * 13 + 11, 8)
                                         strTmp = objUtil.ReplaceBlank(strTmp, "0")
                                         dblFlow = CDbl(strTmp)
