@@ -1,8 +1,3 @@
-Imports LorroLin.HydrographBaseDataStructure
-Imports LorroLin.ResultsBaseDataStructure
-Imports LorroLin.CurveBaseDataStructure
-Imports LorroLin.ProjectBaseDataStructure
-
 Public Class FormViewHydros
 
     Public Sub New()
