@@ -11,7 +11,7 @@ Public Class FormSubarea
     Private pRout2 As COpsRouting 'The second routing operation to work with
     Private pReservoir As COpsReservoir 'The reservoir operation to work with
     Private pProj As CProject 'The project file
-    Public intArrrayId As Long 'The index for the subarea in the Sbs array
+    Public intArrayId As Long 'The index for the subarea in the Sbs array
 
     ''' <summary>
     ''' Set only by cmdOk_Click after ErrorCheck passes, so closing the form any other way leaves it
