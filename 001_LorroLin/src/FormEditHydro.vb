@@ -104,11 +104,11 @@ Public Class FormEditHydro
 
     Private Sub lstPoints_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstPoints.SelectedIndexChanged
         If Me.lstPoints.SelectedIndex >= 0 Then
-            Dim newpt As CIntPoint
-            newpt = lstPoints.SelectedItem
+            Dim pPoint As CIntPoint
+            pPoint = lstPoints.SelectedItem
 
-            Me.txtTime.Text = newpt.intX
-            Me.txtFlow.Text = Format(newpt.dblY, "0.00")
+            Me.txtTime.Text = pPoint.intX
+            Me.txtFlow.Text = Format(pPoint.dblY, "0.00")
         End If
 
         CheckButtons()
@@ -165,22 +165,22 @@ Public Class FormEditHydro
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
 
         If Me.lstPoints.SelectedIndex >= 0 Then
-            Dim intTime As String
-            Dim dblFlow As String
+            Dim strTime As String
+            Dim strFlow As String
             Dim pPoint As CIntPoint
             pPoint = Me.lstPoints.SelectedItem
-            intTime = pPoint.intX
+            strTime = pPoint.intX
 
             ' The first and last points are matched by their time as text, so only exactly 0 and
             ' 1500 are protected from deletion.
-            If intTime = "0" Or intTime = "1500" Then
+            If strTime = "0" Or strTime = "1500" Then
                 MsgBox("You cannot delete the first or last points of this hydrograph.  All GalreRix 2.5 hydrographs must start at 0 minutes and end at 1500 minutes.", MsgBoxStyle.OkOnly, "Warning")
                 Exit Sub
             End If
 
-            dblFlow = Format(pPoint.dblY, "0.00")
+            strFlow = Format(pPoint.dblY, "0.00")
 
-            If MsgBox("Do you want to delete the value of " & dblFlow & " at Time " & intTime & "?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
+            If MsgBox("Do you want to delete the value of " & strFlow & " at Time " & strTime & "?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
                 pHydro.DeletePoint(pPoint.intX)
             End If
         End If
