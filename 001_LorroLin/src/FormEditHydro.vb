@@ -122,7 +122,7 @@ Public Class FormEditHydro
             pGraph = New CGraph
             pGraph.SetHydro(40, 15, 500, 300)
             pGraph.AddCurve(1, Me.pHydro)
-            pGraph.DrawGraph(CType(g, Graphics))
+            pGraph.DrawGraph(g)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error")
         End Try
