@@ -101,7 +101,7 @@ Public Class FormErrors
 
         ' errormessage variables
         Dim sMSG As String
-        Dim sMSGremnder As String
+        Dim sMSGRemainder As String
 
         Dim nPos As Integer
 
@@ -190,24 +190,24 @@ Public Class FormErrors
                 nMsgLines = 1
 
                 If sHeader.Length > nPageWidth Then
-                    sMSGremnder = sHeader         ' initialize the remainder to the full thing
+                    sMSGRemainder = sHeader         ' initialize the remainder to the full thing
                     sHeader = ""
                     ' Wraps at the last space at or before nPageWidth. For example, with width 80
                     ' and a 120-character line whose last such space is at 76, the first line gets
                     ' 76 characters. The remainder is 45 + 44 = 89 characters, so it wraps again.
-                    Do Until sMSGremnder.Length <= nPageWidth
-                        nPos = sMSGremnder.LastIndexOf(" ", nPageWidth)
+                    Do Until sMSGRemainder.Length <= nPageWidth
+                        nPos = sMSGRemainder.LastIndexOf(" ", nPageWidth)
                         ' No space after the message column: the word is cut at the page width.
                         If nPos <= 45 Then nPos = nPageWidth
                         If nPos > 0 Then
-                            sHeader = sHeader + sMSGremnder.Substring(0, nPos) + sCRLF
+                            sHeader = sHeader + sMSGRemainder.Substring(0, nPos) + sCRLF
                             ' The kept space from Substring(nPos) plus 45 spaces puts continuation
                             ' text at column 46, where MESSAGE starts (5+9+2+3+4+2+10+2+7+2 = 46).
-                            sMSGremnder = "                                             " + sMSGremnder.Substring(nPos)
+                            sMSGRemainder = "                                             " + sMSGRemainder.Substring(nPos)
                             nMsgLines = nMsgLines + 1
                         End If
                     Loop
-                    sHeader = sHeader + sMSGremnder      ' add the last bit
+                    sHeader = sHeader + sMSGRemainder      ' add the last bit
                 End If
                 If nLineCount + nMsgLines > pProject.intMaxLines Then
                     nPage += 1
