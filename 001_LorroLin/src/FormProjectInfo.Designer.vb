@@ -41,7 +41,7 @@ Partial Class FormProjectInfo
     Friend WithEvents txtStartNum As System.Windows.Forms.TextBox
     Friend WithEvents cmbStorm As System.Windows.Forms.ComboBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents cmbNewHydro As Button
+    Friend WithEvents cmdNewHydro As Button
     Friend WithEvents OpenFileDlg As OpenFileDialog
     Friend WithEvents HelpProv As HelpProvider
     Friend WithEvents chkOverride As CheckBox
@@ -93,7 +93,7 @@ Partial Class FormProjectInfo
         Me.txtStartNum = New System.Windows.Forms.TextBox()
         Me.cmbStorm = New System.Windows.Forms.ComboBox()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.cmbNewHydro = New System.Windows.Forms.Button()
+        Me.cmdNewHydro = New System.Windows.Forms.Button()
         Me.OpenFileDlg = New System.Windows.Forms.OpenFileDialog()
         Me.HelpProv = New System.Windows.Forms.HelpProvider()
         Me.chkOverride = New System.Windows.Forms.CheckBox()
@@ -395,16 +395,16 @@ Partial Class FormProjectInfo
         Me.Label8.TabIndex = 49
         Me.Label8.Text = "Storm Frequency:"
         '
-        'cmbNewHydro
+        'cmdNewHydro
         '
-        Me.HelpProv.SetHelpKeyword(Me.cmbNewHydro, "LorroLin/Program/ProjectInfo.htm#ImportedHydros")
-        Me.HelpProv.SetHelpNavigator(Me.cmbNewHydro, System.Windows.Forms.HelpNavigator.Topic)
-        Me.cmbNewHydro.Location = New System.Drawing.Point(501, 266)
-        Me.cmbNewHydro.Name = "cmbNewHydro"
-        Me.HelpProv.SetShowHelp(Me.cmbNewHydro, True)
-        Me.cmbNewHydro.Size = New System.Drawing.Size(48, 23)
-        Me.cmbNewHydro.TabIndex = 50
-        Me.cmbNewHydro.Text = "New"
+        Me.HelpProv.SetHelpKeyword(Me.cmdNewHydro, "LorroLin/Program/ProjectInfo.htm#ImportedHydros")
+        Me.HelpProv.SetHelpNavigator(Me.cmdNewHydro, System.Windows.Forms.HelpNavigator.Topic)
+        Me.cmdNewHydro.Location = New System.Drawing.Point(501, 266)
+        Me.cmdNewHydro.Name = "cmdNewHydro"
+        Me.HelpProv.SetShowHelp(Me.cmdNewHydro, True)
+        Me.cmdNewHydro.Size = New System.Drawing.Size(48, 23)
+        Me.cmdNewHydro.TabIndex = 50
+        Me.cmdNewHydro.Text = "New"
         '
         'OpenFileDlg
         '
@@ -597,7 +597,7 @@ Partial Class FormProjectInfo
         Me.Controls.Add(Me.cmbPathType)
         Me.Controls.Add(Me.cmdRenumber)
         Me.Controls.Add(Me.chkOverride)
-        Me.Controls.Add(Me.cmbNewHydro)
+        Me.Controls.Add(Me.cmdNewHydro)
         Me.Controls.Add(Me.txtStartNum)
         Me.Controls.Add(Me.cmbStorm)
         Me.Controls.Add(Me.txtTcOut)

@@ -743,7 +743,7 @@ Public Class FormProjectInfo
     ''' <summary>
     ''' The New button is visible only when the path type is not Relative (see UpdateTypeDesc).
     ''' </summary>
-    Private Sub cmbNewHydro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbNewHydro.Click
+    Private Sub cmdNewHydro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNewHydro.Click
 
         Dim sTemp As String
 
@@ -810,18 +810,18 @@ Public Class FormProjectInfo
         ' chosen or created through cmdHydroFile.
         If cmbPathType.Text = "Relative" Then
             txtTypeDesc.Text = "Output and Hydrograph files will be stored in the same directory as input file. (GalreRix 2.6 default)"
-            cmbNewHydro.Enabled = False
-            cmbNewHydro.Visible = False
+            cmdNewHydro.Enabled = False
+            cmdNewHydro.Visible = False
 
         ElseIf cmbPathType.Text = "Absolute" Then
             txtTypeDesc.Text = "Output and Hydrograph files will be stored using absolute file names and locations (GalreRix 2.5 behavior)"
-            cmbNewHydro.Enabled = True
-            cmbNewHydro.Visible = True
+            cmdNewHydro.Enabled = True
+            cmdNewHydro.Visible = True
 
         Else
             txtTypeDesc.Text = ""
-            cmbNewHydro.Enabled = True
-            cmbNewHydro.Visible = True
+            cmdNewHydro.Enabled = True
+            cmdNewHydro.Visible = True
 
         End If
 
