@@ -498,14 +498,14 @@ Public Class FormProjectInfo
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         ' save data
 
-        Dim tn As Long
+        Dim lSetIndex As Long
         Dim SetInfo As CCurveInfo
 
         If ValidateData() Then
 
-            ' A curve set must be selected. tn indexes arrCurveGroups, whose order matches
+            ' A curve set must be selected. lSetIndex indexes arrCurveGroups, whose order matches
             ' cmbCurveSet's items as added in SetProject.
-            tn = cmbCurveSet.SelectedIndex
+            lSetIndex = cmbCurveSet.SelectedIndex
             pProj.intJobNum = CLng(txtJobNum.Text)
             pProj.intStartNum = CLng(txtStartNum.Text)
             pProj.strProjectName = txtProject.Text
@@ -530,7 +530,7 @@ Public Class FormProjectInfo
             pProj.strPathType = cmbPathType.Text
 
             ' store selected curve set
-            pProj.strUseCurveSet = CType(pProj.arrCurveGroups.Item(CInt(tn)), String)
+            pProj.strUseCurveSet = CType(pProj.arrCurveGroups.Item(CInt(lSetIndex)), String)
 
             ' go through and store data
 
