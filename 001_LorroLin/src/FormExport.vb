@@ -94,8 +94,8 @@ Public Class FormExport
 			chkAll.Visible = True
 			
 			If cmbFormat.SelectedIndex >= 0 Then
-				Dim Card As CExportFileType = cmbFormat.SelectedItem
-				If Card.strKey = "CSV" Then
+				Dim SelFormat As CExportFileType = cmbFormat.SelectedItem
+				If SelFormat.strKey = "CSV" Then
 					chkAll.Enabled = True
 					If chkAll.Checked = True Then
 						cmbHydros.Enabled = False
