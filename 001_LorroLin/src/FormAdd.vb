@@ -38,9 +38,9 @@ Partial Public Class FormAdd
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         If (lstObjects.SelectedIndex >= 0) Then
-            Dim as_item As CAddListItems
-            as_item = lstObjects.SelectedItem
-            If (as_item.strCode = "COPY") Then
+            Dim pItem As CAddListItems
+            pItem = lstObjects.SelectedItem
+            If (pItem.strCode = "COPY") Then
                 If (cmbCopy.SelectedIndex < 0) Then
                     MsgBox("You must select model operation number to complete the copy operation.")
                     cmbCopy.Focus()
@@ -52,7 +52,7 @@ Partial Public Class FormAdd
                 End If
             End If
             blnOk = True
-            strObject = as_item.strCode
+            strObject = pItem.strCode
         End If
         ' The dialog closes even with no entry selected; blnOk then stays False and strObject
         ' stays unset.
@@ -64,9 +64,9 @@ Partial Public Class FormAdd
 
     Private Sub lstObjects_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstObjects.SelectedIndexChanged
         If (lstObjects.SelectedIndex >= 0) Then
-            Dim as_item As CAddListItems
-            as_item = lstObjects.SelectedItem
-            If (as_item.strCode = "COPY") Then
+            Dim pItem As CAddListItems
+            pItem = lstObjects.SelectedItem
+            If (pItem.strCode = "COPY") Then
                 cmbCopy.Enabled = True
             Else
                 cmbCopy.Enabled = False
@@ -76,9 +76,9 @@ Partial Public Class FormAdd
 
     Private Sub lstObjects_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstObjects.MouseDoubleClick
         If (lstObjects.SelectedIndex >= 0) Then
-            Dim as_item As CAddListItems
-            as_item = lstObjects.SelectedItem
-            If (as_item.strCode = "COPY") Then
+            Dim pItem As CAddListItems
+            pItem = lstObjects.SelectedItem
+            If (pItem.strCode = "COPY") Then
                 cmbCopy.Enabled = True
             Else
                 cmbCopy.Enabled = False
