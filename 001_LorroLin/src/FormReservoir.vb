@@ -456,10 +456,10 @@ Public Class FormReservoir
 
         If lstPoints.SelectedIndex >= 0 Then
             Dim lngId As Long
-            Dim sPoint As CCurvePoint
+            Dim pPoint As CCurvePoint
             ' The list index is used directly as the arrPoints index.
             lngId = lstPoints.SelectedIndex
-            sPoint = lstPoints.SelectedItem
+            pPoint = lstPoints.SelectedItem
             If MsgBox("Do you want to delete this Reservoir point?", MsgBoxStyle.OkCancel, "Warning") = MsgBoxResult.Ok Then
                 pRes.pRes.arrPoints.RemoveAt(lngId)
             End If
