@@ -520,7 +520,7 @@ Public Class FormSubarea
         'set the options available and needed for the selected item
         Dim pAllHydros As CHydros
         Dim pHydrograph As CHydrograph
-        Dim pNames As String
+        Dim strHydroName As String
         Dim i As Long
         Select Case cmbOperation.SelectedIndex
             Case 0
@@ -786,9 +786,9 @@ Public Class FormSubarea
                 chkClearLateral.Visible = False
                 lblSplitMsg.Visible = False
                 ' The list is rebuilt from the project's import file on every redraw, so the
-                ' current choice is kept by name and reselected after reloading. pNames stays
+                ' current choice is kept by name and reselected after reloading. strHydroName stays
                 ' Nothing when nothing was selected.
-                pNames = CStr(cmbHydro.SelectedItem) 'remember the selected hydrograph
+                strHydroName = CStr(cmbHydro.SelectedItem) 'remember the selected hydrograph
                 cmbHydro.Items.Clear()
                 pAllHydros = New CHydros
                 pAllHydros.LoadImportHydrographs(pProj.GetHydroFileName())
@@ -796,8 +796,8 @@ Public Class FormSubarea
                     pHydrograph = pAllHydros.arrCurves(i)
                     cmbHydro.Items.Add(pHydrograph.strName)
                 Next i
-                If pNames Is Nothing = False Then
-                    cmbHydro.SelectedItem = pNames
+                If strHydroName Is Nothing = False Then
+                    cmbHydro.SelectedItem = strHydroName
                 End If
         End Select
         ' Each delete button is enabled only while its routing or reservoir exists.
