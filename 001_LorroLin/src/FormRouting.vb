@@ -180,13 +180,11 @@ Public Class FormRouting
 
     End Sub
     Private Sub cmbRouting_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbRouting.SelectedIndexChanged
-        Dim intIndex As Integer
         ' The first call shows the fields for the new type. The second re-applies txtWidth's
         ' enabled state after chkAutoPipe may have been changed below.
         CheckForm()
         'Load stored values for the street type
-        intIndex = cmbRouting.SelectedIndex
-        Select Case intIndex
+        Select Case cmbRouting.SelectedIndex
             Case 4
                 ' An auto-sized pipe shows 0.00 so ErrorCheck's numeric range test on the diameter
                 ' box still passes.
