@@ -119,7 +119,7 @@ Public Class CCurveSet
 
   End Sub
 
-  Public Function GetCurveIdAt(index As Long) As CCurve
+  Public Function GetCurveAt(index As Long) As CCurve
     Dim crvCurve As CCurve
 
     crvCurve = Nothing
@@ -127,7 +127,7 @@ Public Class CCurveSet
     If arrCurves.Count > index Then
       crvCurve = CType(arrCurves.Item(index), CCurve)
     End If
-    GetCurveIdAt = crvCurve
+    GetCurveAt = crvCurve
 
   End Function
 
