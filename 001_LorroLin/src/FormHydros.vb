@@ -6,6 +6,7 @@ Public Class FormHydros
     Dim pHydros As CHydros
 
     Dim strHydroFile As String
+    Dim pProj As CProject
 
     Public Sub New()
         InitializeComponent()
@@ -18,6 +19,7 @@ Public Class FormHydros
 
 
         pHydros = New CHydros
+        pProj = pProject
 
         strHydroFile = pProject.GetHydroFileName
         pErrors = pHydros.LoadImportHydrographs(strHydroFile)
@@ -186,7 +188,7 @@ Public Class FormHydros
                 If pErrors.GetErrorCount > 0 Then
                     MsgBox("Errors were found")
                     Dim frmErr As New FormErrors
-                    frmErr.SetErrors(pErrors, Nothing)
+                    frmErr.SetErrors(pErrors, pProj)
                     frmErr.ShowDialog()
                 End If
             ElseIf OpenFileDlg.FilterIndex = 3 Then
@@ -195,7 +197,7 @@ Public Class FormHydros
                 If pErrors.GetErrorCount > 0 Then
                     MsgBox("Errors were found")
                     Dim frmErr As New FormErrors
-                    frmErr.SetErrors(pErrors, Nothing)
+                    frmErr.SetErrors(pErrors, pProj)
                     frmErr.ShowDialog()
                 End If
             End If

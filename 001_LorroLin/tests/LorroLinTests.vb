@@ -368,6 +368,36 @@ Public Class LorroLinTests
     End Sub
 
     <Fact>
+    Public Sub ImportedHydrographLoadErrorsAreSavedWithTheProjectHeader()
+        Dim f As New FormMain
+        File.WriteAllText(strWork & "/lib.hyd", "PROGRAM GALRERIX2.5HYDRO")
+        File.WriteAllText(strWork & "/late.csv", "Name,LATE" & vbCrLf & "0,0" & vbCrLf & "1500,0" & vbCrLf & "1600,5" & vbCrLf)
+        f.pProj.strProjectPath = strWork
+        f.pProj.strImpHydroFile = "lib.hyd"
+        f.pProj.strProjectName = "Canyon"
+        f.pProj.intJobNum = 12
+        OnShown(Of FormHydros)(Sub(h)
+                                   h.OpenFileDlg.FileName = strWork & "/late.csv"
+                                   h.OpenFileDlg.FilterIndex = 3
+                                   Answer("Open")
+                                   Answer("OK")
+                                   OnShown(Of FormHydroList)(Sub(l) l.cmdClose.PerformClick())
+                                   OnShown(Of FormErrors)(Sub(e)
+                                                              e.SaveFileDlg.FileName = strWork & "/errors.txt"
+                                                              Answer("Save")
+                                                              e.cmdSave.PerformClick()
+                                                              e.Close()
+                                                          End Sub)
+                                   h.cmdImport.PerformClick()
+                                   h.Close()
+                               End Sub)
+        Run(f, f.mnuHydros)
+        Dim strSaved As String = File.ReadAllText(strWork & "/errors.txt")
+        Assert.Contains("Job:     12  Project: Canyon", strSaved)
+        Assert.Contains("Err215   HYDRO LOAD     LATE  Hydrograph contained time values beyond 1500", strSaved)
+    End Sub
+
+    <Fact>
     Public Sub RainCurveLookupsFollowTheCurveSet()
         Dim pProj As New CProject
         pProj.ReloadIniFile()
